@@ -20,10 +20,10 @@ Partial Public Class frmHauptmenue
         Catch ex As Exception
             If Language = "D" Then
                 MessageBox.Show _
-                ("Die angegebene Schnittstelle ist nicht verfügbar!" & Chr$(13) & "Bitte überprüfen Sie die Kommunikationseinstellungen.", "Lanbenia-Munich", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning)
+                ("Die angegebene Schnittstelle ist nicht verfügbar!" & Chr(13) & "Bitte überprüfen Sie die Kommunikationseinstellungen.", "Lanbenia-Munich", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning)
             Else
                 MessageBox.Show _
-                ("The specified COM port is not available!" & Chr$(13) & "Please check the communication settings.", "Lanbenia-Munich", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning)
+                ("The specified COM port is not available!" & Chr(13) & "Please check the communication settings.", "Lanbenia-Munich", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning)
             End If
             ' Jumping to Ende instead of returning keeps the single shared port-closing path.
             GoTo Ende
@@ -179,10 +179,10 @@ Ende:
         Catch ex As Exception
             If Language = "D" Then
                 MessageBox.Show _
-                ("Die angegebene Schnittstelle ist nicht verfügbar!" & Chr$(13) & "Bitte überprüfen Sie die Kommunikationseinstellungen.", "Lanbenia-Munich", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning)
+                ("Die angegebene Schnittstelle ist nicht verfügbar!" & Chr(13) & "Bitte überprüfen Sie die Kommunikationseinstellungen.", "Lanbenia-Munich", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning)
             Else
                 MessageBox.Show _
-                ("The specified COM port is not available!" & Chr$(13) & "Please check the communication settings.", "Lanbenia-Munich", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning)
+                ("The specified COM port is not available!" & Chr(13) & "Please check the communication settings.", "Lanbenia-Munich", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning)
             End If
             GoTo Ende
         End Try
@@ -239,10 +239,10 @@ Ende:
         Catch ex As Exception
             If Language = "D" Then
                 MessageBox.Show _
-                ("Die angegebene Schnittstelle ist nicht verfügbar!" & Chr$(13) & "Bitte überprüfen Sie die Kommunikationseinstellungen.", "Lanbenia-Munich", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning)
+                ("Die angegebene Schnittstelle ist nicht verfügbar!" & Chr(13) & "Bitte überprüfen Sie die Kommunikationseinstellungen.", "Lanbenia-Munich", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning)
             Else
                 MessageBox.Show _
-                ("The specified COM port is not available!" & Chr$(13) & "Please check the communication settings.", "Lanbenia-Munich", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning)
+                ("The specified COM port is not available!" & Chr(13) & "Please check the communication settings.", "Lanbenia-Munich", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning)
             End If
             GoTo Ende
         End Try
@@ -286,10 +286,10 @@ Ende:
         Catch ex As Exception
             If Language = "D" Then
                 MessageBox.Show _
-                ("Die angegebene Schnittstelle ist nicht verfügbar!" & Chr$(13) & "Bitte überprüfen Sie die Kommunikationseinstellungen.", "Lanbenia-Munich", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning)
+                ("Die angegebene Schnittstelle ist nicht verfügbar!" & Chr(13) & "Bitte überprüfen Sie die Kommunikationseinstellungen.", "Lanbenia-Munich", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning)
             Else
                 MessageBox.Show _
-                ("The specified COM port is not available!" & Chr$(13) & "Please check the communication settings.", "Lanbenia-Munich", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning)
+                ("The specified COM port is not available!" & Chr(13) & "Please check the communication settings.", "Lanbenia-Munich", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning)
             End If
             GoTo Ende
         End Try
