@@ -734,4 +734,143 @@ Partial Public Class frmHauptmenue
         End Select
 
     End Sub
+
+    ''' <summary>
+    ''' Zeichnet das Geschwindigkeitsprofil des aktuellen Satzes schematisch in das untere Feld
+    ''' (zwischen Label65, Label64, Label67 und Label63) und beschriftet es. Die Beschriftungen stehen
+    ''' an festen Stellen, die Strecken werden darunter gesetzt, nicht maßstäblich.
+    ''' </summary>
+    Private Sub Streckengrafik_zeichnen()
+        Dim Stift As Pen
+        Dim Satz As clsMotor
+        Dim Spitze As Integer
+        Dim Schritte, Rampenschritte, Rampenzeit, Restschritte As Double
+        Dim xOben As Integer
+        Const x0 As Integer = 336, yNull As Integer = 480, yF1 As Integer = 461, yF2 As Integer = 431, yF3 As Integer = 403
+
+        If GrafikNeu = False Then Exit Sub
+        Satz = Motor(Motornummer, Satznummer)
+        If Satz Is Nothing Then Exit Sub
+
+        ' Frequenz in der Geschwindigkeitseinheit des Motors, wie in Streckendaten_anzeigen
+        Dim FrequenzText = Function(Hz As Double) As String
+                               With Motor(Motornummer, 0)
+                                   Select Case .EinheitGeschwindigkeit
+                                       Case "U/min"
+                                           Return Hz_in_Umin(Hz, .Schrittmodus, .Schrittwinkel, .Getriebe, .Untersetzung).ToString("N1") & IIf(Language = "D", " U/min", " rpm")
+                                       Case "mm/s"
+                                           Return Hz_in_mms(Hz, .Schrittmodus, .Schrittwinkel, .Vorschubkonstante, .Getriebe, .Untersetzung).ToString("N3") & " mm/s"
+                                   End Select
+                               End With
+                               Return Hz.ToString & " Hz"
+                           End Function
+        Dim SchritteText As String = IIf(Language = "D", " Schr.", " steps")
+
+        If Not gStrecke Is Nothing Then gStrecke.Dispose()
+        gStrecke = Me.CreateGraphics()
+        gStrecke.FillRectangle(New SolidBrush(Me.BackColor), 252, 348, 452, 168)
+
+        If Language = "D" Then
+            lblStreckengrafik.Text = "Streckengrafik Satz " & Satznummer
+            lblBeschreibungStreckengrafik.Text = "Modus Takt-Richtung"
+        Else
+            lblStreckengrafik.Text = "Route Graph Record " & Satznummer
+            lblBeschreibungStreckengrafik.Text = "Step-Direction Mode"
+        End If
+        lblBeschreibungStreckengrafik.Visible = (Motor(Motornummer, 0).Betriebsmodus = "T")
+        lblFrequenz1.Visible = Not lblBeschreibungStreckengrafik.Visible
+        lblFrequenz3.Visible = lblFrequenz1.Visible
+        lblBeschleunigungsschritte1.Visible = lblFrequenz1.Visible
+        lblBeschleunigungszeitGrafik1.Visible = lblFrequenz1.Visible
+        lblFrequenz2.Visible = False
+        lblTriggerText.Visible = False
+        lblTrigger.Visible = False
+        lblBeschleunigungsschritte2.Visible = False
+        lblBeschleunigungszeitGrafik2.Visible = False
+        lblGesamtstrecke.Visible = False
+        lblGesamtzeit.Visible = False
+        If lblBeschreibungStreckengrafik.Visible Then
+            GrafikNeu = False
+            Exit Sub
+        End If
+
+        Stift = New Pen(Color.Black, 1)
+        gStrecke.DrawLine(Stift, x0, yNull, 700, yNull)
+        Stift.Dispose()
+        Stift = New Pen(Color.Blue, 2)
+        lblFrequenz1.Text = FrequenzText(Satz.Startfrequenz)
+        gStrecke.DrawLine(Stift, x0, yNull, x0, yF1)
+        Schritte = System.Math.Abs(Satz.Schritte)
+
+        Select Case Motor(Motornummer, 0).Betriebsmodus
+            Case "F"
+                ' Rampe auf V1, Triggerpunkt, Rampe auf V2, dann die Schritte ab dem Trigger
+                lblFrequenz2.Text = FrequenzText(Satz.Maximalfrequenz1)
+                lblFrequenz3.Text = FrequenzText(Satz.Maximalfrequenz2)
+                lblFrequenz2.Visible = True
+                lblTriggerText.Visible = True
+                lblTrigger.Visible = True
+                Rampenschritte = Beschleunigungs_Schritte(Satz.Startfrequenz, Satz.Maximalfrequenz1, Satz.Rampe)
+                Rampenzeit = Beschleunigungs_Zeit(Satz.Startfrequenz, Satz.Maximalfrequenz1, Satz.Rampe)
+                lblBeschleunigungsschritte1.Text = Rampenschritte & SchritteText
+                lblBeschleunigungszeitGrafik1.Text = (Rampenzeit * 1000).ToString("N2") & " ms"
+                Rampenschritte = Beschleunigungs_Schritte(System.Math.Min(Satz.Maximalfrequenz1, Satz.Maximalfrequenz2), System.Math.Max(Satz.Maximalfrequenz1, Satz.Maximalfrequenz2), Satz.Rampe)
+                Rampenzeit = Beschleunigungs_Zeit(System.Math.Min(Satz.Maximalfrequenz1, Satz.Maximalfrequenz2), System.Math.Max(Satz.Maximalfrequenz1, Satz.Maximalfrequenz2), Satz.Rampe)
+                Restschritte = System.Math.Max(0, Schritte - Rampenschritte)
+                lblBeschleunigungsschritte2.Text = Rampenschritte & SchritteText
+                lblBeschleunigungszeitGrafik2.Text = (Rampenzeit * 1000).ToString("N2") & " ms"
+                lblGesamtstrecke.Text = Schritte & SchritteText
+                lblGesamtzeit.Text = ((Rampenzeit + Restschritte / Satz.Maximalfrequenz2) * 1000).ToString("N2") & " ms"
+                lblBeschleunigungsschritte2.Visible = True
+                lblBeschleunigungszeitGrafik2.Visible = True
+                lblGesamtstrecke.Visible = True
+                lblGesamtzeit.Visible = True
+                gStrecke.DrawLine(Stift, x0, yF1, 412, yF2)
+                gStrecke.DrawLine(Stift, 412, yF2, 482, yF2)
+                gStrecke.DrawLine(Stift, 482, yF2, 576, yF3)
+                gStrecke.DrawLine(Stift, 576, yF3, 690, yF3)
+                gStrecke.DrawLine(Stift, 690, yF3, 690, yNull)
+                Stift.Dispose()
+                Stift = New Pen(Color.Red, 1)
+                Stift.DashStyle = Drawing2D.DashStyle.Dash
+                gStrecke.DrawLine(Stift, 435, 412, 435, yNull)
+            Case Else
+                lblFrequenz3.Text = FrequenzText(Satz.Maximalfrequenz1)
+                ' Bei zu kurzer Strecke wird V1 nicht erreicht: höchste 100-Hz-Stufe, deren zwei
+                ' Rampen in die Strecke passen (Dreieck)
+                Spitze = Satz.Maximalfrequenz1
+                If Motor(Motornummer, 0).Betriebsmodus = "P" And Not (Satz.ReferenzfahrtExt Or Satz.ReferenzfahrtInt) Then
+                    Do While Spitze - 100 >= Satz.Startfrequenz And 2 * Beschleunigungs_Schritte(Satz.Startfrequenz, Spitze, Satz.Rampe) > Schritte
+                        Spitze = Spitze - 100
+                    Loop
+                    If Spitze < Satz.Maximalfrequenz1 Then lblFrequenz3.Text = FrequenzText(Spitze)
+                End If
+                Rampenschritte = Beschleunigungs_Schritte(Satz.Startfrequenz, Spitze, Satz.Rampe)
+                Rampenzeit = Beschleunigungs_Zeit(Satz.Startfrequenz, Spitze, Satz.Rampe)
+                lblBeschleunigungsschritte1.Text = Rampenschritte & SchritteText
+                lblBeschleunigungszeitGrafik1.Text = (Rampenzeit * 1000).ToString("N2") & " ms"
+                If Motor(Motornummer, 0).Betriebsmodus = "D" Or Satz.ReferenzfahrtExt Or Satz.ReferenzfahrtInt Then
+                    ' Drehzahlbetrieb und Referenzfahrt: kein Endpunkt, die Fahrt läuft bis zum Stopp
+                    gStrecke.DrawLine(Stift, x0, yF1, 412, yF3)
+                    gStrecke.DrawLine(Stift, 412, yF3, 700, yF3)
+                Else
+                    Restschritte = System.Math.Max(0, Schritte - 2 * Rampenschritte)
+                    lblBeschleunigungsschritte2.Text = lblBeschleunigungsschritte1.Text
+                    lblBeschleunigungszeitGrafik2.Text = lblBeschleunigungszeitGrafik1.Text
+                    lblGesamtstrecke.Text = Schritte & SchritteText
+                    lblGesamtzeit.Text = ((2 * Rampenzeit + Restschritte / Spitze) * 1000).ToString("N2") & " ms"
+                    lblBeschleunigungsschritte2.Visible = True
+                    lblBeschleunigungszeitGrafik2.Visible = True
+                    lblGesamtstrecke.Visible = True
+                    lblGesamtzeit.Visible = True
+                    xOben = IIf(Spitze < Satz.Maximalfrequenz1, 447, 412)
+                    gStrecke.DrawLine(Stift, x0, yF1, xOben, yF3)
+                    gStrecke.DrawLine(Stift, xOben, yF3, 894 - xOben, yF3)
+                    gStrecke.DrawLine(Stift, 894 - xOben, yF3, 576, yF1)
+                    gStrecke.DrawLine(Stift, 576, yF1, 576, yNull)
+                End If
+        End Select
+        Stift.Dispose()
+        GrafikNeu = False
+    End Sub
 End Class
