@@ -240,7 +240,7 @@ Public Class frmDatenSpeichern
                         If Not Startfrequenz_setzen(Motornummer, Motor(Motornummer, Indexwert).Startfrequenz.ToString) Then Exit For
                     Else
                         '04.07.03
-                        EingangsparameterStartfrequenz = Motor(Motornummer, Satznummer).Startfrequenz
+                        EingangsparameterStartfrequenz = Motor(Motornummer, Indexwert).Startfrequenz
                         If Not Startfrequenz_setzen(Motornummer, EingangsparameterStartfrequenz.ToString) Then Exit For
                     End If
                     ProgressBar1.Value = ProgressBar1.Value + 1
@@ -248,10 +248,10 @@ Public Class frmDatenSpeichern
                     ProgressBar1.Value = ProgressBar1.Value + 1
                     If Motor(Motornummer, 0).Steuerung = "SMCI21-1" Then
                         '02.04.03
-                        If Not Rampe_setzen(Motornummer, (256 - Motor(Motornummer, Satznummer).Rampe).ToString) Then Exit For
+                        If Not Rampe_setzen(Motornummer, (256 - Motor(Motornummer, Indexwert).Rampe).ToString) Then Exit For
                     Else
                         '04.07.03
-                        If Not Rampe_setzen(Motornummer, Motor(Motornummer, Satznummer).Rampe.ToString) Then Exit For
+                        If Not Rampe_setzen(Motornummer, Motor(Motornummer, Indexwert).Rampe.ToString) Then Exit For
                     End If
                     ProgressBar1.Value = ProgressBar1.Value + 1
                     If Motor(Motornummer, Indexwert).Richtung = "rechts" Then
@@ -315,10 +315,10 @@ Public Class frmDatenSpeichern
                     ProgressBar1.Value = ProgressBar1.Value + 1
                     If Motor(Motornummer, 0).Steuerung = "SMCI21-1" Then
                         '02.04.03
-                        If Not Rampe_setzen(Motornummer, (256 - Motor(Motornummer, Satznummer).Rampe).ToString) Then Exit For
+                        If Not Rampe_setzen(Motornummer, (256 - Motor(Motornummer, Indexwert).Rampe).ToString) Then Exit For
                     Else
                         '03.2.03
-                        If Not Rampe_setzen(Motornummer, Motor(Motornummer, Satznummer).Rampe.ToString) Then Exit For
+                        If Not Rampe_setzen(Motornummer, Motor(Motornummer, Indexwert).Rampe.ToString) Then Exit For
                     End If
                     ProgressBar1.Value = ProgressBar1.Value + 1
                     If Motor(Motornummer, Indexwert).Richtung = "rechts" Then
@@ -367,7 +367,7 @@ Public Class frmDatenSpeichern
                         If Not Startfrequenz_setzen(Motornummer, Motor(Motornummer, Indexwert).Startfrequenz.ToString) Then Exit For
                     Else
                         '03.02.03
-                        EingangsparameterStartfrequenz = Motor(Motornummer, Satznummer).Startfrequenz
+                        EingangsparameterStartfrequenz = Motor(Motornummer, Indexwert).Startfrequenz
                         If Not Startfrequenz_setzen(Motornummer, EingangsparameterStartfrequenz.ToString) Then Exit For
                     End If
                     ProgressBar1.Value = ProgressBar1.Value + 1

@@ -88,7 +88,7 @@ Partial Public Class frmHauptmenue
         mnuMotor7.Checked = True
         Motornummer = 7
         lblMotornummer.Text = "Motor " & CStr(Motornummer) & " " & Motor(Motornummer, 0).Steuerung
-        Motordaten_anzeigen()
+        Motorwechsel()
     End Sub
     Private Sub mnuMotor8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMotor8.Click
         MotorcheckAus()

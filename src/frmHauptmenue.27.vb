@@ -226,10 +226,10 @@ Partial Public Class frmHauptmenue
     End Sub
 
     Private Sub DateiSpeichern()
-        ' The path is taken back out of the window title. Start position 21 belongs to the
-        ' "Lanbenia-Munich      " prefix that is set after each save and load, and it must change
-        ' together with that prefix.
-        Pfad = Mid(Form.ActiveForm.Text, 21, Len(Form.ActiveForm.Text))
+        ' The path is taken back out of the window title. Start position 22 follows the 21
+        ' characters of the "Lanbenia-Munich      " prefix that is set after each save and load,
+        ' and it must change together with that prefix.
+        Pfad = Mid(Form.ActiveForm.Text, 22, Len(Form.ActiveForm.Text))
         Dim Leserichtung As System.IO.StreamWriter
         Dim Zeilencounter1 As Integer
         Dim Zeilencounter2 As Integer

@@ -69,8 +69,8 @@ Partial Public Class frmHauptmenue
 
         ' Only "D" selects the German title. Any other Language value, including an empty one,
         ' falls back to the English title.
-        If Language = "D" Then Me.Text = "Contoso-Motion      Unbenannt.pdi" Else _
-           Me.Text = "Contoso-Motion      unknown.pdi"
+        If Language = "D" Then Me.Text = "Lanbenia-Munich      Unbenannt.pdi" Else _
+           Me.Text = "Lanbenia-Munich      unknown.pdi"
         Motornummer = 1
         Satznummer = 1
         ' Shows "Motor 1 PD4-I-V2", taking the controller name the loop just wrote.

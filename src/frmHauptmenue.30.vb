@@ -227,7 +227,7 @@ Partial Public Class frmHauptmenue
                                     ' unit.
                                     Motor(Motornummer, 0).EinheitGeschwindigkeit = "U/min"
                                 Else
-                                    Motor(Motornummer, 0).EinheitGeschwindigkeit = "rpm"
+                                    Motor(Motornummer, 0).EinheitGeschwindigkeit = "U/min"
                                 End If
                                 lblMotornummer.Text = "Motor " & Motornummer & " " & Motor(Motornummer, 0).Steuerung
                                 lblStartfrequenz.Visible = False

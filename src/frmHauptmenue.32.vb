@@ -209,10 +209,8 @@ Partial Public Class frmHauptmenue
             cmdSatztest.Text = Replace(cmdSatztest.Text, "Increase Speed", "Drehzahl erhöhen")
             cmdSatztest.Text = Replace(cmdSatztest.Text, "Trigger On", "Trigger ein")
             cmdDatenSpeichern.Text = Replace(cmdDatenSpeichern.Text, "Store Data", "Daten speichern")
-            ' The English branch writes "Decrease speed" with a lower-case s, so this Replace
-            ' compares text case-insensitively (all occurrences, from position 1) to turn that
-            ' caption back into German; the other Replace calls here use the default
-            ' case-sensitive comparison.
+            ' This Replace compares text case-insensitively (all occurrences, from position 1);
+            ' the other Replace calls here use the default case-sensitive comparison.
             cmdDatenSpeichern.Text = Replace(cmdDatenSpeichern.Text, "Decrease Speed", "Drehzahl verringern", 1, -1, CompareMethod.Text)
             ' The case-sensitive match keeps repeated German calls from growing the caption:
             ' "stopp" contains no capital "Stop", so a second pass changes nothing. The same holds
@@ -424,7 +422,7 @@ Partial Public Class frmHauptmenue
             cmdSatztest.Text = Replace(cmdSatztest.Text, "Drehzahl erhöhen", "Increase Speed")
             cmdSatztest.Text = Replace(cmdSatztest.Text, "Trigger ein", "Trigger On")
             cmdDatenSpeichern.Text = Replace(cmdDatenSpeichern.Text, "Daten speichern", "Store Data")
-            cmdDatenSpeichern.Text = Replace(cmdDatenSpeichern.Text, "Drehzahl verringern", "Decrease speed")
+            cmdDatenSpeichern.Text = Replace(cmdDatenSpeichern.Text, "Drehzahl verringern", "Decrease Speed")
             cmdDatenSpeichern.Text = Replace(cmdDatenSpeichern.Text, "stopp", "Stop")
             cmdDatenAuslesen.Text = Replace(cmdDatenAuslesen.Text, "Daten auslesen", "Readout Data")
             cmdDatenAuslesen.Text = Replace(cmdDatenAuslesen.Text, "Satz", "Record")
