@@ -746,7 +746,8 @@ Partial Public Class frmHauptmenue
         Dim Spitze As Integer
         Dim Schritte, Rampenschritte, Rampenzeit, Restschritte As Double
         Dim xOben As Integer
-        Const x0 As Integer = 336, yNull As Integer = 480, yF1 As Integer = 461, yF2 As Integer = 431, yF3 As Integer = 403
+        Dim Modus As String
+        Dim Offen As Boolean
 
         If GrafikNeu = False Then Exit Sub
         Satz = Motor(Motornummer, Satznummer)
@@ -766,10 +767,6 @@ Partial Public Class frmHauptmenue
                            End Function
         Dim SchritteText As String = IIf(Language = "D", " Schr.", " steps")
 
-        If Not gStrecke Is Nothing Then gStrecke.Dispose()
-        gStrecke = Me.CreateGraphics()
-        gStrecke.FillRectangle(New SolidBrush(Me.BackColor), 252, 348, 452, 168)
-
         If Language = "D" Then
             lblStreckengrafik.Text = "Streckengrafik Satz " & Satznummer
             lblBeschreibungStreckengrafik.Text = "Modus Takt-Richtung"
@@ -777,39 +774,49 @@ Partial Public Class frmHauptmenue
             lblStreckengrafik.Text = "Route Graph Record " & Satznummer
             lblBeschreibungStreckengrafik.Text = "Step-Direction Mode"
         End If
-        lblBeschreibungStreckengrafik.Visible = (Motor(Motornummer, 0).Betriebsmodus = "T")
-        lblFrequenz1.Visible = Not lblBeschreibungStreckengrafik.Visible
-        lblFrequenz3.Visible = lblFrequenz1.Visible
-        lblBeschleunigungsschritte1.Visible = lblFrequenz1.Visible
-        lblBeschleunigungszeitGrafik1.Visible = lblFrequenz1.Visible
-        lblFrequenz2.Visible = False
-        lblTriggerText.Visible = False
-        lblTrigger.Visible = False
-        lblBeschleunigungsschritte2.Visible = False
-        lblBeschleunigungszeitGrafik2.Visible = False
-        lblGesamtstrecke.Visible = False
-        lblGesamtzeit.Visible = False
+        ' Sichtbarkeit einmal setzen: jede Änderung zeichnet das Formular neu (OnPaint)
+        Modus = Motor(Motornummer, 0).Betriebsmodus
+        Offen = Modus = "D" Or (Modus = "P" And (Satz.ReferenzfahrtExt Or Satz.ReferenzfahrtInt))
+        lblBeschreibungStreckengrafik.Visible = (Modus = "T")
+        lblFrequenz1.Visible = (Modus <> "T")
+        lblFrequenz3.Visible = (Modus <> "T")
+        lblBeschleunigungsschritte1.Visible = (Modus <> "T")
+        lblBeschleunigungszeitGrafik1.Visible = (Modus <> "T")
+        lblFrequenz2.Visible = (Modus = "F")
+        lblTriggerText.Visible = (Modus = "F")
+        lblTrigger.Visible = (Modus = "F")
+        lblBeschleunigungsschritte2.Visible = (Modus <> "T" And Not Offen)
+        lblBeschleunigungszeitGrafik2.Visible = (Modus <> "T" And Not Offen)
+        lblGesamtstrecke.Visible = (Modus <> "T" And Not Offen)
+        lblGesamtzeit.Visible = (Modus <> "T" And Not Offen)
+        If Not gStrecke Is Nothing Then gStrecke.Dispose()
+        gStrecke = Me.CreateGraphics()
+        gStrecke.FillRectangle(New SolidBrush(Me.BackColor), Label65.Right, Label67.Bottom, Label64.Left - Label65.Right, Label63.Top - Label67.Bottom)
         If lblBeschreibungStreckengrafik.Visible Then
             GrafikNeu = False
             Exit Sub
         End If
 
+        ' Die Strecken liegen unter den Beschriftungen (Lage nach der Skalierung des Formulars)
+        Dim x0 As Integer = lblFrequenz1.Right + 4, yNull As Integer = lblBeschleunigungsschritte1.Top - 4
+        Dim yF1 As Integer = lblFrequenz1.Top + lblFrequenz1.Height \ 2
+        Dim yF2 As Integer = lblFrequenz2.Top + lblFrequenz2.Height \ 2
+        Dim yF3 As Integer = lblFrequenz3.Top + lblFrequenz3.Height \ 2
+        Dim xRampe1 As Integer = lblBeschleunigungsschritte1.Right, xRampe2 As Integer = lblBeschleunigungsschritte2.Left
+        Dim xEnde As Integer = lblBeschleunigungsschritte2.Right, xRechts As Integer = Label64.Left - 4
         Stift = New Pen(Color.Black, 1)
-        gStrecke.DrawLine(Stift, x0, yNull, 700, yNull)
+        gStrecke.DrawLine(Stift, x0, yNull, xRechts, yNull)
         Stift.Dispose()
         Stift = New Pen(Color.Blue, 2)
         lblFrequenz1.Text = FrequenzText(Satz.Startfrequenz)
         gStrecke.DrawLine(Stift, x0, yNull, x0, yF1)
         Schritte = System.Math.Abs(Satz.Schritte)
 
-        Select Case Motor(Motornummer, 0).Betriebsmodus
+        Select Case Modus
             Case "F"
                 ' Rampe auf V1, Triggerpunkt, Rampe auf V2, dann die Schritte ab dem Trigger
                 lblFrequenz2.Text = FrequenzText(Satz.Maximalfrequenz1)
                 lblFrequenz3.Text = FrequenzText(Satz.Maximalfrequenz2)
-                lblFrequenz2.Visible = True
-                lblTriggerText.Visible = True
-                lblTrigger.Visible = True
                 Rampenschritte = Beschleunigungs_Schritte(Satz.Startfrequenz, Satz.Maximalfrequenz1, Satz.Rampe)
                 Rampenzeit = Beschleunigungs_Zeit(Satz.Startfrequenz, Satz.Maximalfrequenz1, Satz.Rampe)
                 lblBeschleunigungsschritte1.Text = Rampenschritte & SchritteText
@@ -821,25 +828,21 @@ Partial Public Class frmHauptmenue
                 lblBeschleunigungszeitGrafik2.Text = (Rampenzeit * 1000).ToString("N2") & " ms"
                 lblGesamtstrecke.Text = Schritte & SchritteText
                 lblGesamtzeit.Text = ((Rampenzeit + Restschritte / Satz.Maximalfrequenz2) * 1000).ToString("N2") & " ms"
-                lblBeschleunigungsschritte2.Visible = True
-                lblBeschleunigungszeitGrafik2.Visible = True
-                lblGesamtstrecke.Visible = True
-                lblGesamtzeit.Visible = True
-                gStrecke.DrawLine(Stift, x0, yF1, 412, yF2)
-                gStrecke.DrawLine(Stift, 412, yF2, 482, yF2)
-                gStrecke.DrawLine(Stift, 482, yF2, 576, yF3)
-                gStrecke.DrawLine(Stift, 576, yF3, 690, yF3)
-                gStrecke.DrawLine(Stift, 690, yF3, 690, yNull)
+                gStrecke.DrawLine(Stift, x0, yF1, xRampe1, yF2)
+                gStrecke.DrawLine(Stift, xRampe1, yF2, xRampe2, yF2)
+                gStrecke.DrawLine(Stift, xRampe2, yF2, xEnde, yF3)
+                gStrecke.DrawLine(Stift, xEnde, yF3, lblGesamtstrecke.Right, yF3)
+                gStrecke.DrawLine(Stift, lblGesamtstrecke.Right, yF3, lblGesamtstrecke.Right, yNull)
                 Stift.Dispose()
                 Stift = New Pen(Color.Red, 1)
                 Stift.DashStyle = Drawing2D.DashStyle.Dash
-                gStrecke.DrawLine(Stift, 435, 412, 435, yNull)
+                gStrecke.DrawLine(Stift, lblTrigger.Left + lblTrigger.Width \ 2, lblTriggerText.Bottom, lblTrigger.Left + lblTrigger.Width \ 2, yNull)
             Case Else
                 lblFrequenz3.Text = FrequenzText(Satz.Maximalfrequenz1)
                 ' Bei zu kurzer Strecke wird V1 nicht erreicht: höchste 100-Hz-Stufe, deren zwei
                 ' Rampen in die Strecke passen (Dreieck)
                 Spitze = Satz.Maximalfrequenz1
-                If Motor(Motornummer, 0).Betriebsmodus = "P" And Not (Satz.ReferenzfahrtExt Or Satz.ReferenzfahrtInt) Then
+                If Not Offen Then
                     Do While Spitze - 100 >= Satz.Startfrequenz And 2 * Beschleunigungs_Schritte(Satz.Startfrequenz, Spitze, Satz.Rampe) > Schritte
                         Spitze = Spitze - 100
                     Loop
@@ -849,25 +852,21 @@ Partial Public Class frmHauptmenue
                 Rampenzeit = Beschleunigungs_Zeit(Satz.Startfrequenz, Spitze, Satz.Rampe)
                 lblBeschleunigungsschritte1.Text = Rampenschritte & SchritteText
                 lblBeschleunigungszeitGrafik1.Text = (Rampenzeit * 1000).ToString("N2") & " ms"
-                If Motor(Motornummer, 0).Betriebsmodus = "D" Or Satz.ReferenzfahrtExt Or Satz.ReferenzfahrtInt Then
+                If Offen Then
                     ' Drehzahlbetrieb und Referenzfahrt: kein Endpunkt, die Fahrt läuft bis zum Stopp
-                    gStrecke.DrawLine(Stift, x0, yF1, 412, yF3)
-                    gStrecke.DrawLine(Stift, 412, yF3, 700, yF3)
+                    gStrecke.DrawLine(Stift, x0, yF1, xRampe1, yF3)
+                    gStrecke.DrawLine(Stift, xRampe1, yF3, xRechts, yF3)
                 Else
                     Restschritte = System.Math.Max(0, Schritte - 2 * Rampenschritte)
                     lblBeschleunigungsschritte2.Text = lblBeschleunigungsschritte1.Text
                     lblBeschleunigungszeitGrafik2.Text = lblBeschleunigungszeitGrafik1.Text
                     lblGesamtstrecke.Text = Schritte & SchritteText
                     lblGesamtzeit.Text = ((2 * Rampenzeit + Restschritte / Spitze) * 1000).ToString("N2") & " ms"
-                    lblBeschleunigungsschritte2.Visible = True
-                    lblBeschleunigungszeitGrafik2.Visible = True
-                    lblGesamtstrecke.Visible = True
-                    lblGesamtzeit.Visible = True
-                    xOben = IIf(Spitze < Satz.Maximalfrequenz1, 447, 412)
+                    xOben = IIf(Spitze < Satz.Maximalfrequenz1, (xRampe1 + xRampe2) \ 2, xRampe1)
                     gStrecke.DrawLine(Stift, x0, yF1, xOben, yF3)
-                    gStrecke.DrawLine(Stift, xOben, yF3, 894 - xOben, yF3)
-                    gStrecke.DrawLine(Stift, 894 - xOben, yF3, 576, yF1)
-                    gStrecke.DrawLine(Stift, 576, yF1, 576, yNull)
+                    gStrecke.DrawLine(Stift, xOben, yF3, xRampe1 + xRampe2 - xOben, yF3)
+                    gStrecke.DrawLine(Stift, xRampe1 + xRampe2 - xOben, yF3, xEnde, yF1)
+                    gStrecke.DrawLine(Stift, xEnde, yF1, xEnde, yNull)
                 End If
         End Select
         Stift.Dispose()

@@ -1,0 +1,146 @@
+Imports System.Linq
+Imports Microsoft.Win32
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Test helpers: every form of the program runs on one UI thread, message boxes are answered by a
+''' Windows Forms timer on that thread, and the controller stand-in is started the way start.sh does
+''' (stubs/Steuerung/starten.sh on a socat pseudo-terminal pair, COM1 pointed at it).
+''' </summary>
+Public Module Umgebung
+    ''' <summary>Texts of the message boxes answered since the last Ui call.</summary>
+    Public Meldungen As New List(Of String)
+    ''' <summary>Button that answers a question box ("Yes", "No", "OK", "Cancel").</summary>
+    Public Antwort As String = "Yes"
+    ''' <summary>One-shot hook for another modal window; True when it was handled.</summary>
+    Public Dialog As Func(Of Form, Boolean)
+    Public ReadOnly Wurzel As String = Wurzel_suchen()
+    Private Bote As Control
+    Private Verzeichnis As String
+    Private ReadOnly RegistrierungVorher As Dictionary(Of String, Object) = Registrierung_lesen()
+
+    Private Function Wurzel_suchen() As String
+        Dim d As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until IO.Directory.Exists(IO.Path.Combine(d, "stubs"))
+            d = IO.Path.GetDirectoryName(d.TrimEnd("/"c))
+        Loop
+        Return d
+    End Function
+
+    ''' <summary>Runs the action on the UI thread and rethrows what it threw.</summary>
+    Public Sub Ui(ByVal Aktion As Action)
+        If Bote Is Nothing Then
+            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Aufräumen()
+            Dim Bereit As New Threading.ManualResetEvent(False)
+            Dim t As New Threading.Thread(Sub()
+                                              Bote = New Control
+                                              Bote.CreateControl()
+                                              Dim Wächter As New Timer With {.Interval = 100}
+                                              AddHandler Wächter.Tick, AddressOf Fenster_beantworten
+                                              Wächter.Start()
+                                              Bereit.Set()
+                                              Application.Run()
+                                          End Sub)
+            t.SetApartmentState(Threading.ApartmentState.STA)
+            t.IsBackground = True
+            t.Start()
+            Bereit.WaitOne()
+        End If
+        Meldungen.Clear()
+        Dim Fehler As Exception = Nothing
+        Bote.Invoke(New MethodInvoker(Sub()
+                                          Try
+                                              Aktion()
+                                          Catch ex As Exception
+                                              Fehler = ex
+                                          End Try
+                                      End Sub))
+        If Fehler IsNot Nothing Then Throw New Exception(Fehler.ToString, Fehler)
+    End Sub
+
+    Private Sub Fenster_beantworten(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            If Not f.Visible Then Continue For
+            If f.GetType.Name = "MessageBoxForm" Then
+                Meldungen.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                Dim Knöpfe As List(Of Button) = f.Controls.OfType(Of Button).ToList
+                Dim Knopf As Button = Knöpfe.FirstOrDefault(Function(b) b.Text = Antwort)
+                If Knopf Is Nothing Then Knopf = Knöpfe.First
+                Knopf.PerformClick()
+                Exit Sub
+            ElseIf Dialog IsNot Nothing AndAlso Dialog(f) Then
+                Dialog = Nothing
+                Exit Sub
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Starts a fresh controller stand-in and points COM1 at it.</summary>
+    Public Sub Steuerung_starten(Optional ByVal Optionen As String = "")
+        Steuerung_beenden()
+        Verzeichnis = IO.Path.Combine(IO.Path.GetTempPath, "pdi-test-" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(Verzeichnis)
+        Process.Start(New ProcessStartInfo("bash", """" & Wurzel & "/stubs/Steuerung/starten.sh"" " & Verzeichnis & " " & Optionen) With {.UseShellExecute = False})
+        Do Until IO.File.Exists(Verzeichnis & "/com1")
+            Threading.Thread.Sleep(50)
+        Loop
+        Environment.SetEnvironmentVariable("COM1", Verzeichnis & "/com1")
+        Com.Port = 1
+    End Sub
+
+    Private Sub Steuerung_beenden()
+        If Verzeichnis Is Nothing Then Exit Sub
+        Process.Start("pkill", "-f " & Verzeichnis).WaitForExit()
+        Verzeichnis = Nothing
+    End Sub
+
+    ''' <summary>The main window as the program shows it, with a saved COM1 and German, after File › New.</summary>
+    Public Function Hauptfenster() As frmHauptmenue
+        If Verzeichnis Is Nothing Then Steuerung_starten()
+        Dim f As frmHauptmenue = Nothing
+        Ui(Sub()
+               If Not frmHauptmenue.DefInstance.Visible Then
+                   Registrierung_schreiben("1", "D")
+                   frmHauptmenue.DefInstance.Show()
+               End If
+               Com.Port = 1
+               f = frmHauptmenue.DefInstance
+               If Language <> "D" Then f.mnuSpracheDeutsch.PerformClick()
+               f.mnuDateiNeu.PerformClick()
+           End Sub)
+        Return f
+    End Function
+
+    ''' <summary>Selects a record as a click into its distance field does.</summary>
+    Public Sub Satz_wählen(ByVal f As frmHauptmenue, ByVal Nummer As Integer)
+        Dim Feld As Control = CType(CallByName(f, "txtStrecke" & Nummer, CallType.Get), Control)
+        Feld.GetType.GetMethod("OnGotFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Feld, New Object() {EventArgs.Empty})
+    End Sub
+
+    Public Function Registrierung_lesen() As Dictionary(Of String, Object)
+        Dim Schlüssel As RegistryKey = Registry.CurrentUser.OpenSubKey("PDI_PORT")
+        If Schlüssel Is Nothing Then Return Nothing
+        Return Schlüssel.GetValueNames.ToDictionary(Function(n) n, Function(n) Schlüssel.GetValue(n))
+    End Function
+
+    ''' <summary>Writes HKCU\PDI_PORT as the program does; Nothing for the port deletes the key.</summary>
+    Public Sub Registrierung_schreiben(ByVal Port As String, ByVal Sprache As String)
+        Registry.CurrentUser.DeleteSubKeyTree("PDI_PORT", False)
+        If Port Is Nothing Then Exit Sub
+        Dim Schlüssel As RegistryKey = Registry.CurrentUser.CreateSubKey("PDI_PORT")
+        Schlüssel.SetValue("Portnummer", Port)
+        If Sprache IsNot Nothing Then Schlüssel.SetValue("Language", Sprache)
+        Schlüssel.Close()
+    End Sub
+
+    Private Sub Aufräumen()
+        Steuerung_beenden()
+        Registry.CurrentUser.DeleteSubKeyTree("PDI_PORT", False)
+        If RegistrierungVorher Is Nothing Then Exit Sub
+        Dim Schlüssel As RegistryKey = Registry.CurrentUser.CreateSubKey("PDI_PORT")
+        For Each w In RegistrierungVorher
+            Schlüssel.SetValue(w.Key, w.Value)
+        Next
+        Schlüssel.Close()
+    End Sub
+End Module
