@@ -140,7 +140,7 @@ Partial Public Class frmHauptmenue
         ' The window title is the only place the current file path is kept. The dialog is used
         ' only while the title shows one of these two untitled names, so these strings must match
         ' the title text exactly.
-        If Form.ActiveForm.Text = "Lanbenia-Munich      Unbenannt.pdi" Or Form.ActiveForm.Text = "Lanbenia-Munich      unknown.pdi" Then
+        If Me.Text = "Lanbenia-Munich      Unbenannt.pdi" Or Me.Text = "Lanbenia-Munich      unknown.pdi" Then
             DateiSpeichernUnter()
         Else : DateiSpeichern()
         End If
@@ -222,14 +222,14 @@ Partial Public Class frmHauptmenue
             Leserichtung.Close()
         End If
         ' This also runs on cancel, leaving the title at the untitled name set above.
-        Form.ActiveForm.Text = "Lanbenia-Munich      " & Pfad
+        Me.Text = "Lanbenia-Munich      " & Pfad
     End Sub
 
     Private Sub DateiSpeichern()
         ' The path is taken back out of the window title. Start position 22 follows the 21
         ' characters of the "Lanbenia-Munich      " prefix that is set after each save and load,
         ' and it must change together with that prefix.
-        Pfad = Mid(Form.ActiveForm.Text, 22, Len(Form.ActiveForm.Text))
+        Pfad = Mid(Me.Text, 22, Len(Me.Text))
         Dim Leserichtung As System.IO.StreamWriter
         Dim Zeilencounter1 As Integer
         Dim Zeilencounter2 As Integer
@@ -286,7 +286,7 @@ Partial Public Class frmHauptmenue
         Next
         Leserichtung.Close()
 
-        Form.ActiveForm.Text = "Lanbenia-Munich      " & Pfad
+        Me.Text = "Lanbenia-Munich      " & Pfad
     End Sub
 
     Private Sub DateiOeffnen()

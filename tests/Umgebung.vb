@@ -111,10 +111,14 @@ Public Module Umgebung
         Return f
     End Function
 
+    ''' <summary>Raises GotFocus as a click into the control does (no window manager gives focus here).</summary>
+    Public Sub Fokus(ByVal Feld As Control)
+        GetType(Control).GetMethod("OnGotFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Feld, New Object() {EventArgs.Empty})
+    End Sub
+
     ''' <summary>Selects a record as a click into its distance field does.</summary>
     Public Sub Satz_wählen(ByVal f As frmHauptmenue, ByVal Nummer As Integer)
-        Dim Feld As Control = CType(CallByName(f, "txtStrecke" & Nummer, CallType.Get), Control)
-        Feld.GetType.GetMethod("OnGotFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Feld, New Object() {EventArgs.Empty})
+        Fokus(CType(CallByName(f, "txtStrecke" & Nummer, CallType.Get), Control))
     End Sub
 
     Public Function Registrierung_lesen() As Dictionary(Of String, Object)
