@@ -245,12 +245,15 @@ Public Class HauptfensterTests
     <Fact>
     Public Sub Hilfedatei_neben_dem_Programm_hat_Inhalt_und_Index()
         Dim Hilfe As String = IO.Path.Combine(Wurzel, "src/bin/Debug/net48/PDx-I V5 Hilfe.chm")
-        Dim chmls As Process = Process.Start(New ProcessStartInfo("chmls", "list """ & Hilfe & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim Liste As String = chmls.StandardOutput.ReadToEnd
-        chmls.WaitForExit()
-        Assert.Contains(".hhc", Liste)
-        Assert.Contains(".hhk", Liste)
-        Assert.Contains("referenzfahrt.htm", Liste.ToLower)
+        For Each Teil As String In {"toc", "index"}
+            Dim Ziel As String = IO.Path.GetTempFileName
+            Process.Start(New ProcessStartInfo("chmls", "extract" & Teil & " """ & Hilfe & """ " & Ziel) With {.UseShellExecute = False, .RedirectStandardOutput = True}).WaitForExit()
+            Dim Liste As String = IO.File.ReadAllText(Ziel)
+            IO.File.Delete(Ziel)
+            For Each Seite As String In {"datei", "modus", "referenzfahrt", "inbetriebnahme", "reglereinstellungen"}
+                Assert.Contains("""" & Seite & ".htm""", Liste)
+            Next
+        Next
     End Sub
 
     <Fact>
