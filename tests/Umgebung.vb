@@ -94,7 +94,7 @@ Public Module Umgebung
         Verzeichnis = Nothing
     End Sub
 
-    ''' <summary>The main window as the program shows it, with a saved COM1 and German, after File › New.</summary>
+    ''' <summary>The main window as the program shows it, with a saved COM1 and German, after File › New and Mode › Position.</summary>
     Public Function Hauptfenster() As frmHauptmenue
         If Verzeichnis Is Nothing Then Steuerung_starten()
         Dim f As frmHauptmenue = Nothing
@@ -107,6 +107,7 @@ Public Module Umgebung
                f = frmHauptmenue.DefInstance
                If Language <> "D" Then f.mnuSpracheDeutsch.PerformClick()
                f.mnuDateiNeu.PerformClick()
+               f.mnuPosition.PerformClick()
            End Sub)
         Return f
     End Function
