@@ -349,13 +349,14 @@ Schritt_Ende:
     End Sub
 
     Private Sub cmdLöschen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLöschen.Click
-        Me.b.Dispose()
         lblYAchse.Visible = 0
         lbl100ms.Visible = 0
         lbl200ms.Visible = 0
         lbl300ms.Visible = 0
         lbl400ms.Visible = 0
         lbl500ms.Visible = 0
+        ' Disposed only now: hiding a label repaints the form (OnPaint shows b) at once under Mono.
+        Me.b.Dispose()
         b = New Bitmap(504, 167, Imaging.PixelFormat.Format32bppArgb)
         PictureBox1.Image = b
         ' A counter of 0 makes the next test draw in red on the fresh bitmap. ErsteWerte False

@@ -2,6 +2,7 @@ Imports System.Linq
 Imports System.Threading.Thread
 
 ''' <summary>Jobs that run the controller from the main window (jobs.md 10–17) and the rules they rest on.</summary>
+<Collection("Programm")>
 Public Class FahrtTests
     Private Shared Function Knöpfe(ByVal f As frmHauptmenue) As String()
         Return {f.cmdSatztest.Text, f.cmdDatenSpeichern.Text, f.cmdDatenAuslesen.Text}

@@ -1,6 +1,7 @@
 Imports System.Linq
 
 ''' <summary>The main window's jobs that do not talk to the controller (jobs.md 1–9, 18–21).</summary>
+<Collection("Programm")>
 Public Class HauptfensterTests
     ''' <summary>Answers a file dialog of Mono's with the given path.</summary>
     Private Shared Function Datei(ByVal Pfad As String) As Func(Of Form, Boolean)

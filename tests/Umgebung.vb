@@ -15,7 +15,10 @@ Public Module Umgebung
     ''' <summary>One-shot hook for another modal window; True when it was handled.</summary>
     Public Dialog As Func(Of Form, Boolean)
     Public ReadOnly Wurzel As String = Wurzel_suchen()
+    ''' <summary>Exceptions that the UI thread's message loop caught (e.g. in a paint handler).</summary>
+    Private ReadOnly Ausnahmen As New List(Of Exception)
     Private Bote As Control
+    Private UiThread As Threading.Thread
     Private Verzeichnis As String
     Private ReadOnly RegistrierungVorher As Dictionary(Of String, Object) = Registrierung_lesen()
 
@@ -30,9 +33,9 @@ Public Module Umgebung
     ''' <summary>Runs the action on the UI thread and rethrows what it threw.</summary>
     Public Sub Ui(ByVal Aktion As Action)
         If Bote Is Nothing Then
-            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Aufräumen()
             Dim Bereit As New Threading.ManualResetEvent(False)
-            Dim t As New Threading.Thread(Sub()
+            UiThread = New Threading.Thread(Sub()
+                                              AddHandler Application.ThreadException, Sub(s, a) Ausnahmen.Add(a.Exception)
                                               Bote = New Control
                                               Bote.CreateControl()
                                               Dim Wächter As New Timer With {.Interval = 100}
@@ -41,9 +44,9 @@ Public Module Umgebung
                                               Bereit.Set()
                                               Application.Run()
                                           End Sub)
-            t.SetApartmentState(Threading.ApartmentState.STA)
-            t.IsBackground = True
-            t.Start()
+            UiThread.SetApartmentState(Threading.ApartmentState.STA)
+            UiThread.IsBackground = True
+            UiThread.Start()
             Bereit.WaitOne()
         End If
         Meldungen.Clear()
@@ -55,6 +58,8 @@ Public Module Umgebung
                                               Fehler = ex
                                           End Try
                                       End Sub))
+        If Fehler Is Nothing And Ausnahmen.Count > 0 Then Fehler = Ausnahmen(0)
+        Ausnahmen.Clear()
         If Fehler IsNot Nothing Then Throw New Exception(Fehler.ToString, Fehler)
     End Sub
 
@@ -138,7 +143,17 @@ Public Module Umgebung
         Schlüssel.Close()
     End Sub
 
-    Private Sub Aufräumen()
+    ''' <summary>After the last test: closes the windows, ends the UI thread and the stand-in, restores the registry.</summary>
+    Public Sub Aufräumen()
+        If Bote IsNot Nothing Then
+            Bote.Invoke(New MethodInvoker(Sub()
+                                              For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                                  f.Dispose()
+                                              Next
+                                              Application.ExitThread()
+                                          End Sub))
+            UiThread.Join(10000)
+        End If
         Steuerung_beenden()
         Registry.CurrentUser.DeleteSubKeyTree("PDI_PORT", False)
         If RegistrierungVorher Is Nothing Then Exit Sub
@@ -149,3 +164,16 @@ Public Module Umgebung
         Schlüssel.Close()
     End Sub
 End Module
+
+''' <summary>All tests share the program's one UI thread and stand-in, so they run as one collection.</summary>
+<CollectionDefinition("Programm")>
+Public Class Programm
+    Implements ICollectionFixture(Of Programmende)
+End Class
+
+Public Class Programmende
+    Implements IDisposable
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Aufräumen()
+    End Sub
+End Class
