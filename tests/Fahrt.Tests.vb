@@ -28,6 +28,20 @@ Public Class FahrtTests
     End Sub
 
     <Fact>
+    Public Sub Satztest_übernimmt_die_gemeldete_DMCI62_auch_auf_Englisch()
+        Dim f As frmHauptmenue = Hauptfenster()
+        Steuerung_starten("--typ C2")
+        Ui(Sub()
+               f.mnuSpracheEnglisch.PerformClick()
+               Antwort = "Yes"
+               f.cmdSatztest.PerformClick()
+               Assert.Equal("Current controller version is DMCI62" & vbCrLf & "Change version?", Meldungen(0))
+               Assert.Equal({"DMCI62", "U/min"}, {Motor(1, 0).Steuerung, Motor(1, 0).EinheitGeschwindigkeit})
+               Assert.Equal("rpm", f.lblEinheitMaximalfrequenz.Text)
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Drehzahlbetrieb_startet_wird_schneller_langsamer_und_stoppt()
         Dim f As frmHauptmenue = Hauptfenster()
         Steuerung_starten()
