@@ -791,7 +791,9 @@ Partial Public Class frmHauptmenue
         lblGesamtzeit.Visible = (Modus <> "T" And Not Offen)
         If Not gStrecke Is Nothing Then gStrecke.Dispose()
         gStrecke = Me.CreateGraphics()
-        gStrecke.FillRectangle(New SolidBrush(Me.BackColor), Label65.Right, Label67.Bottom, Label64.Left - Label65.Right, Label63.Top - Label67.Bottom)
+        Using Hintergrund As New SolidBrush(Me.BackColor)
+            gStrecke.FillRectangle(Hintergrund, Label65.Right, Label67.Bottom, Label64.Left - Label65.Right, Label63.Top - Label67.Bottom)
+        End Using
         If lblBeschreibungStreckengrafik.Visible Then
             GrafikNeu = False
             Exit Sub
