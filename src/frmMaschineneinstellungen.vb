@@ -685,6 +685,7 @@ es_soll_weitergehen_check:
                         Else
                             MessageBox.Show("feed rate must be greater then 0!", "Lanbenia-Munich", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         End If
+                        If Com.IsOpen Then Com.Close()
                         Exit Sub
                     End If
                 Catch ex As Exception
@@ -693,6 +694,7 @@ es_soll_weitergehen_check:
                     Else
                         MessageBox.Show("invalid feed rate!", "Lanbenia-Munich", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     End If
+                    If Com.IsOpen Then Com.Close()
                     Exit Sub
                 End Try
         End Select
@@ -714,6 +716,7 @@ es_soll_weitergehen_check:
                 Else
                     MessageBox.Show("invalid gear reduction!", "Lanbenia-Munich", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End If
+                If Com.IsOpen Then Com.Close()
                 Exit Sub
             End Try
         Else

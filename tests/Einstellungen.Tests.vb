@@ -48,10 +48,17 @@ Public Class EinstellungenTests
                m.cmbEinheitStrecke.Text = "Grad"
                m.cmbMotorSchrittwinkel.Text = "0,9°/Schritt"
                m.txtUmkehrspiel.Text = "300"
+               ' eine abgelehnte Untersetzung lässt den Port nicht offen: das nächste OK sendet
+               m.chkGetriebeuntersetzung.Checked = True
+               m.txtGetriebeuntersetzung.Text = "abc"
+               m.cmdOK.PerformClick()
+               Assert.Equal({"Ungültige Getriebeuntersetzung!"}, Meldungen)
+               m.txtGetriebeuntersetzung.Text = "2"
                m.cmdOK.PerformClick()
                Assert.True(f.Visible)
+               Assert.Single(Meldungen)
                Assert.Equal({"Grad", "0,9", "300"}, {Motor(1, 0).EinheitSchritte, CStr(Motor(1, 0).Schrittwinkel), CStr(Motor(1, 0).Umkehrspiel)})
-               Assert.Equal(Schritte_in_Grad(400, "Halbschritt", 0.9, False, 1, 4000), CDbl(f.txtStrecke1.Text))
+               Assert.Equal(Schritte_in_Grad(400, "Halbschritt", 0.9, True, 2, 4000), CDbl(f.txtStrecke1.Text))
                Neu_und_auslesen(f)
                Assert.Equal(300, Motor(1, 0).Umkehrspiel)
            End Sub)
