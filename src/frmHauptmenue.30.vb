@@ -116,6 +116,7 @@ Partial Public Class frmHauptmenue
         ElseIf cmdSatztest.Text = "Trigger ein" Or cmdSatztest.Text = "Trigger On" Then
 
             If Not StatusabfrageAktiv(Motornummer) Then
+                cmdDatenAuslesen.Enabled = True
                 If Language = "D" Then
                     cmdSatztest.Text = "Test Satz " & Satznummer
                     cmdDatenSpeichern.Text = "Daten speichern"

@@ -85,6 +85,16 @@ Public Class FahrtTests
                Assert.Equal("Daten speichern", f.cmdDatenSpeichern.Text)
                f.cmdZählerstand.PerformClick()
                Assert.Empty(Meldungen)
+               f.cmdSatztest.PerformClick()
+               Assert.False(f.cmdDatenAuslesen.Enabled)
+           End Sub)
+        ' die Fahrt ist schon zu Ende (neue Steuerung): Trigger geht in Ruhe und gibt Auslesen frei
+        Steuerung_starten()
+        Ui(Sub()
+               f.cmdSatztest.PerformClick()
+               Assert.Equal({"Steuerung ist nicht aktiv!"}, Meldungen)
+               Assert.Equal({"Test Satz 1", "Daten speichern", "Daten auslesen"}, Knöpfe(f))
+               Assert.True(f.cmdDatenAuslesen.Enabled)
            End Sub)
     End Sub
 
