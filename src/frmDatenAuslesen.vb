@@ -143,7 +143,11 @@ Partial Public Class frmDatenAuslesen
                 GoTo Exit_Sub
             End If
         ElseIf Tmp_Version = "6J" And Motor(Motornummer, 0).Steuerung <> "PD6-I" Then
-            Antwort = MessageBox.Show("Aktuelle Motorversion PD6-I" & vbCrLf & "Version ändern?", "Lanbenia-Munich", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+            If Language = "D" Then
+                Antwort = MessageBox.Show("Aktuelle Motorversion PD6-I" & vbCrLf & "Version ändern?", "Lanbenia-Munich", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+            Else
+                Antwort = MessageBox.Show("Current controller version is PD6-I" & vbCrLf & "Change version?", "Lanbenia-Munich", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+            End If
 
             If Antwort = vbYes Then
                 Motor(Motornummer, 0).Steuerung = "PD6-I"
@@ -615,6 +619,10 @@ Partial Public Class frmDatenAuslesen
             ' 16, 0, 1 give 16 + 0*256 + 1*65536 = 65552.
             Tmp_Antwort = Adresse_Auslesen(Motornummer, Adresse)
 
+            If Tmp_Antwort = "Fehler" Then
+                GoTo Exit_Sub
+            End If
+
             Motor(Motornummer, Tmp_Index).Schritte = CDbl(Tmp_Antwort)
 
             Tmp_Adresse = Tmp_Adresse + 1
@@ -626,6 +634,10 @@ Partial Public Class frmDatenAuslesen
 
             Tmp_Antwort = Adresse_Auslesen(Motornummer, Adresse)
 
+            If Tmp_Antwort = "Fehler" Then
+                GoTo Exit_Sub
+            End If
+
             Motor(Motornummer, Tmp_Index).Schritte = Motor(Motornummer, Tmp_Index).Schritte + CDbl(Tmp_Antwort) * 256
 
             Tmp_Adresse = Tmp_Adresse + 1
@@ -636,6 +648,10 @@ Partial Public Class frmDatenAuslesen
             End If
 
             Tmp_Antwort = Adresse_Auslesen(Motornummer, Adresse)
+
+            If Tmp_Antwort = "Fehler" Then
+                GoTo Exit_Sub
+            End If
 
             Motor(Motornummer, Tmp_Index).Schritte = Motor(Motornummer, Tmp_Index).Schritte + CDbl(Tmp_Antwort) * 2 ^ 16
 
@@ -661,6 +677,10 @@ Partial Public Class frmDatenAuslesen
 
             Tmp_Antwort = Adresse_Auslesen(Motornummer, Adresse)
 
+            If Tmp_Antwort = "Fehler" Then
+                GoTo Exit_Sub
+            End If
+
             ' Start frequency is scaled by 100 on most models and by 10 on DMCI62. For example, a
             ' raw 5 gives 500 or 50.
             If Motor(Motornummer, 0).Steuerung <> "DMCI62" Then
@@ -682,6 +702,10 @@ Partial Public Class frmDatenAuslesen
 
             Tmp_Antwort = Adresse_Auslesen(Motornummer, Adresse)
 
+            If Tmp_Antwort = "Fehler" Then
+                GoTo Exit_Sub
+            End If
+
             Motor(Motornummer, Tmp_Index).Maximalfrequenz1 = CInt(Tmp_Antwort) * 100
 
             ProgressBar1.Value += 1
@@ -695,6 +719,10 @@ Partial Public Class frmDatenAuslesen
             End If
             If Motor(Motornummer, 0).Steuerung <> "SMCI21-1" Then
                 Tmp_Antwort = Adresse_Auslesen(Motornummer, Adresse)
+
+                If Tmp_Antwort = "Fehler" Then
+                    GoTo Exit_Sub
+                End If
 
                 Motor(Motornummer, Tmp_Index).Maximalfrequenz2 = CInt(Tmp_Antwort) * 100
 
@@ -714,6 +742,10 @@ Partial Public Class frmDatenAuslesen
             End If
 
             Tmp_Antwort = Adresse_Auslesen(Motornummer, Adresse)
+
+            If Tmp_Antwort = "Fehler" Then
+                GoTo Exit_Sub
+            End If
             If Motor(Motornummer, 0).Steuerung <> "SMCI21-1" Then
                 Motor(Motornummer, Tmp_Index).Rampe = CInt(Tmp_Antwort)
             Else
@@ -781,6 +813,10 @@ Partial Public Class frmDatenAuslesen
 
                 Tmp_Antwort = Adresse_Auslesen(Motornummer, Adresse)
 
+                If Tmp_Antwort = "Fehler" Then
+                    GoTo Exit_Sub
+                End If
+
                 ' Pause is stored in tenths. For example, a raw 25 gives 2.5.
                 Motor(Motornummer, Tmp_Index).Satzpause = CDbl(Tmp_Antwort) / 10
 
@@ -796,6 +832,10 @@ Partial Public Class frmDatenAuslesen
                 End If
 
                 Tmp_Antwort = Adresse_Auslesen(Motornummer, Adresse)
+
+                If Tmp_Antwort = "Fehler" Then
+                    GoTo Exit_Sub
+                End If
 
                 Motor(Motornummer, Tmp_Index).Satzdurchgänge = CInt(Tmp_Antwort)
 
@@ -929,9 +969,17 @@ Partial Public Class frmDatenAuslesen
             'Überlastdauer
             Tmp_Antwort = Adresse_Auslesen(Motornummer, "238")
 
+            If Tmp_Antwort = "Fehler" Then
+                GoTo Exit_Sub
+            End If
+
             Tmp_Langzeit = CInt(Tmp_Antwort)
 
             Tmp_Antwort = Adresse_Auslesen(Motornummer, "239")
+
+            If Tmp_Antwort = "Fehler" Then
+                GoTo Exit_Sub
+            End If
 
             Tmp_Zahl = CInt(Tmp_Antwort)
 
