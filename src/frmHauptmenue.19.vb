@@ -363,9 +363,9 @@ Ende:
                 Streckengrafik_zeichnen()
             Catch ex As Exception
                 If UCase(txtStrecke2.Text) = "R" Then
-                    ' External reference run is set on the current record, Satznummer.
-                    Motor(Motornummer, Satznummer).ReferenzfahrtExt = True 'Referenzfahrt extern aktivieren
-                    Motor(Motornummer, Satznummer).ReferenzfahrtInt = False 'Referenzfahrt intern zurücksetzen
+                    ' External reference run is set on record 2.
+                    Motor(Motornummer, 2).ReferenzfahrtExt = True 'Referenzfahrt extern aktivieren
+                    Motor(Motornummer, 2).ReferenzfahrtInt = False 'Referenzfahrt intern zurücksetzen
                     lblRichtung.Visible = True
                     cmbRichtung.Visible = True
                     lblSatzdurchgänge.Visible = False
