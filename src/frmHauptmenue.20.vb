@@ -74,8 +74,8 @@ Partial Public Class frmHauptmenue
         Catch ex As Exception
             ' The match is case-insensitive but exact, so " R" or "Ref" does not count.
             If UCase(txtStrecke3.Text) = "R" Then
-                Motor(Motornummer, Satznummer).ReferenzfahrtExt = True
-                Motor(Motornummer, Satznummer).ReferenzfahrtInt = False
+                Motor(Motornummer, 3).ReferenzfahrtExt = True
+                Motor(Motornummer, 3).ReferenzfahrtInt = False
                 lblRichtung.Visible = True
                 cmbRichtung.Visible = True
                 lblSatzdurchgänge.Visible = False
@@ -177,8 +177,8 @@ Partial Public Class frmHauptmenue
             Call Streckengrafik_zeichnen()
         Catch ex As Exception
             If UCase(txtStrecke4.Text) = "R" Then
-                Motor(Motornummer, Satznummer).ReferenzfahrtExt = True
-                Motor(Motornummer, Satznummer).ReferenzfahrtInt = False
+                Motor(Motornummer, 4).ReferenzfahrtExt = True
+                Motor(Motornummer, 4).ReferenzfahrtInt = False
                 lblRichtung.Visible = True
                 cmbRichtung.Visible = True
                 lblSatzdurchgänge.Visible = False
@@ -280,8 +280,8 @@ Partial Public Class frmHauptmenue
             Call Streckengrafik_zeichnen()
         Catch ex As Exception
             If UCase(txtStrecke5.Text) = "R" Then
-                Motor(Motornummer, Satznummer).ReferenzfahrtExt = True
-                Motor(Motornummer, Satznummer).ReferenzfahrtInt = False
+                Motor(Motornummer, 5).ReferenzfahrtExt = True
+                Motor(Motornummer, 5).ReferenzfahrtInt = False
                 lblRichtung.Visible = True
                 cmbRichtung.Visible = True
                 lblSatzdurchgänge.Visible = False
