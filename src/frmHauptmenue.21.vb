@@ -77,11 +77,11 @@ Partial Public Class frmHauptmenue
 
             Catch ex As Exception
                 ' Case-insensitive. "R" selects an external reference run. The flags are written
-                ' to the set at Satznummer, and the pass, pause and unit fields are hidden because
+                ' to set 6, and the pass, pause and unit fields are hidden because
                 ' no distance applies.
                 If UCase(txtStrecke6.Text) = "R" Then
-                    Motor(Motornummer, Satznummer).ReferenzfahrtExt = True
-                    Motor(Motornummer, Satznummer).ReferenzfahrtInt = False
+                    Motor(Motornummer, 6).ReferenzfahrtExt = True
+                    Motor(Motornummer, 6).ReferenzfahrtInt = False
                     lblRichtung.Visible = True
                     cmbRichtung.Visible = True
 
@@ -193,10 +193,10 @@ Partial Public Class frmHauptmenue
                 Streckengrafik_zeichnen()
 
             Catch ex As Exception
-                ' External reference run. The flags go to the set at Satznummer.
+                ' External reference run. The flags go to set 7.
                 If UCase(txtStrecke7.Text) = "R" Then
-                    Motor(Motornummer, Satznummer).ReferenzfahrtExt = True
-                    Motor(Motornummer, Satznummer).ReferenzfahrtInt = False
+                    Motor(Motornummer, 7).ReferenzfahrtExt = True
+                    Motor(Motornummer, 7).ReferenzfahrtInt = False
                     lblRichtung.Visible = True
                     cmbRichtung.Visible = True
 
@@ -306,10 +306,10 @@ Partial Public Class frmHauptmenue
                 Streckengrafik_zeichnen()
 
             Catch ex As Exception
-                ' External reference run. The flags go to the set at Satznummer.
+                ' External reference run. The flags go to set 8.
                 If UCase(txtStrecke8.Text) = "R" Then
-                    Motor(Motornummer, Satznummer).ReferenzfahrtExt = True
-                    Motor(Motornummer, Satznummer).ReferenzfahrtInt = False
+                    Motor(Motornummer, 8).ReferenzfahrtExt = True
+                    Motor(Motornummer, 8).ReferenzfahrtInt = False
                     lblRichtung.Visible = True
                     cmbRichtung.Visible = True
 
