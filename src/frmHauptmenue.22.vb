@@ -74,8 +74,8 @@ Partial Public Class frmHauptmenue
                 ' where the letter commands are read. "R" in either case selects an external
                 ' reference run and "I" an internal one.
                 If UCase(txtStrecke9.Text) = "R" Then
-                    Motor(Motornummer, Satznummer).ReferenzfahrtExt = True
-                    Motor(Motornummer, Satznummer).ReferenzfahrtInt = False
+                    Motor(Motornummer, 9).ReferenzfahrtExt = True
+                    Motor(Motornummer, 9).ReferenzfahrtInt = False
                     lblRichtung.Visible = True
                     cmbRichtung.Visible = True
                     lblSatzdurchgänge.Visible = False
@@ -174,8 +174,8 @@ Partial Public Class frmHauptmenue
                 ' As for record 9, non-numeric text lands here and is checked for the "R" and "I"
                 ' commands.
                 If UCase(txtStrecke10.Text) = "R" Then
-                    Motor(Motornummer, Satznummer).ReferenzfahrtExt = True
-                    Motor(Motornummer, Satznummer).ReferenzfahrtInt = False
+                    Motor(Motornummer, 10).ReferenzfahrtExt = True
+                    Motor(Motornummer, 10).ReferenzfahrtInt = False
                     lblRichtung.Visible = True
                     cmbRichtung.Visible = True
                     lblSatzdurchgänge.Visible = False
@@ -271,8 +271,8 @@ Partial Public Class frmHauptmenue
                 ' As for record 9, non-numeric text lands here and is checked for the "R" and "I"
                 ' commands.
                 If UCase(txtStrecke11.Text) = "R" Then
-                    Motor(Motornummer, Satznummer).ReferenzfahrtExt = True
-                    Motor(Motornummer, Satznummer).ReferenzfahrtInt = False
+                    Motor(Motornummer, 11).ReferenzfahrtExt = True
+                    Motor(Motornummer, 11).ReferenzfahrtInt = False
                     lblRichtung.Visible = True
                     cmbRichtung.Visible = True
                     lblSatzdurchgänge.Visible = False
