@@ -83,8 +83,8 @@ Partial Public Class frmHauptmenue
                 'Wenn kein numerisches Zeichen oder Referenzfahrtzeichen eingetragen ist, Schriftfarbe auf rot setzen
                 If UCase(txtStrecke12.Text) = "R" Then
                     ' UCase above makes lower-case "r" and "i" equivalent to the upper-case codes.
-                    Motor(Motornummer, Satznummer).ReferenzfahrtExt = True
-                    Motor(Motornummer, Satznummer).ReferenzfahrtInt = False
+                    Motor(Motornummer, 12).ReferenzfahrtExt = True
+                    Motor(Motornummer, 12).ReferenzfahrtInt = False
                     lblRichtung.Visible = True
                     cmbRichtung.Visible = True
                     lblSatzdurchgänge.Visible = False
@@ -191,8 +191,8 @@ Partial Public Class frmHauptmenue
             Catch ex As Exception
                 'Wenn kein numerisches Zeichen oder Referenzfahrtzeichen eingetragen ist, Schriftfarbe auf rot setzen
                 If UCase(txtStrecke13.Text) = "R" Then
-                    Motor(Motornummer, Satznummer).ReferenzfahrtExt = True
-                    Motor(Motornummer, Satznummer).ReferenzfahrtInt = False
+                    Motor(Motornummer, 13).ReferenzfahrtExt = True
+                    Motor(Motornummer, 13).ReferenzfahrtInt = False
                     lblRichtung.Visible = True
                     cmbRichtung.Visible = True
                     lblSatzdurchgänge.Visible = False
@@ -296,8 +296,8 @@ Partial Public Class frmHauptmenue
             Catch ex As Exception
                 'Wenn kein numerisches Zeichen oder Referenzfahrtzeichen eingetragen ist, Schriftfarbe auf rot setzen
                 If UCase(txtStrecke14.Text) = "R" Then
-                    Motor(Motornummer, Satznummer).ReferenzfahrtExt = True
-                    Motor(Motornummer, Satznummer).ReferenzfahrtInt = False
+                    Motor(Motornummer, 14).ReferenzfahrtExt = True
+                    Motor(Motornummer, 14).ReferenzfahrtInt = False
                     lblRichtung.Visible = True
                     cmbRichtung.Visible = True
                     lblSatzdurchgänge.Visible = False
