@@ -92,10 +92,9 @@ Partial Public Class frmHauptmenue
             ' externe Referenzfahrt ausgewählt
             If UCase(txtStrecke15.Text) = "R" Then
 
-                ' The external reference flags are set on the record at Satznummer, while the
-                ' numeric path above writes to record 15.
-                Motor(Motornummer, Satznummer).ReferenzfahrtExt = True
-                Motor(Motornummer, Satznummer).ReferenzfahrtInt = False
+                ' The external reference flags are set on record 15, like the numeric path above.
+                Motor(Motornummer, 15).ReferenzfahrtExt = True
+                Motor(Motornummer, 15).ReferenzfahrtInt = False
 
                 lblRichtung.Visible = True
                 cmbRichtung.Visible = True
@@ -230,8 +229,8 @@ Partial Public Class frmHauptmenue
 
             ' externe Referenzfahrt ausgewählt
             If UCase(txtStrecke16.Text) = "R" Then
-                Motor(Motornummer, Satznummer).ReferenzfahrtExt = True
-                Motor(Motornummer, Satznummer).ReferenzfahrtInt = False
+                Motor(Motornummer, 16).ReferenzfahrtExt = True
+                Motor(Motornummer, 16).ReferenzfahrtInt = False
 
                 lblRichtung.Visible = True
                 cmbRichtung.Visible = True
