@@ -175,13 +175,14 @@ Partial Public Class frmHauptmenue
                     End If
                 End If
                 BeschleunigungshochV = Motor(Motornummer, Satznummer).Rampe
-                ' Sums one term per 100 Hz step, both ends included. Each term is Verzögerung /
+                ' Sums one term per 100 Hz step, both ends included; a zero step is skipped, as it
+                ' would divide by zero. Each term is Verzögerung /
                 ' (intV * 100) * Rampe seconds. Verzögerung is intV / 10 rounded to a whole
                 ' number, so a term is about Rampe / 1000 s. Example: 1000 to 3000 Hz with Rampe
                 ' 10 runs intV 10 to 30, giving 21 terms of roughly 10 ms, about 210 ms in total.
                 ' The loop only counts upward, so zielfrequenz must hold the lower value or the
                 ' sum stays zero.
-                For intV = zielfrequenz To startfrequenz
+                For intV = Math.Max(zielfrequenz, 1) To startfrequenz
                     Verzögerung = 0.001 / (1 / (intV * 100))
                     ' For the lowest steps, with intV up to about 5, the rounded Verzögerung is 0.
                     ' Forcing it to 1 keeps those steps from adding no time.
