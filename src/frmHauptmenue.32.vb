@@ -224,13 +224,13 @@ Partial Public Class frmHauptmenue
 
 
             ' The shown text is read before Items.Clear, which drops the old entries. Only "Right"
-            ' becomes "rechts"; every other previous text, including an empty one, becomes
-            ' "links".
+            ' or "rechts" becomes "rechts"; every other previous text, including an empty one,
+            ' becomes "links".
             Bezeichnung = cmbRichtung.Text
             cmbRichtung.Items.Clear()
             cmbRichtung.Items.Add("links")
             cmbRichtung.Items.Add("rechts")
-            If Bezeichnung = "Right" Then
+            If Bezeichnung = "Right" OrElse Bezeichnung = "rechts" Then
                 cmbRichtung.Text = "rechts"
             Else
                 cmbRichtung.Text = "links"
@@ -429,13 +429,13 @@ Partial Public Class frmHauptmenue
             cmdDatenAuslesen.Text = Replace(cmdDatenAuslesen.Text, "stopp", "Stop")
 
 
-            ' Mirror of the German branch: only "rechts" becomes "Right"; every other previous
-            ' text becomes "Left".
+            ' Mirror of the German branch: only "rechts" or "Right" becomes "Right"; every other
+            ' previous text becomes "Left".
             Bezeichnung = cmbRichtung.Text
             cmbRichtung.Items.Clear()
             cmbRichtung.Items.Add("Left")
             cmbRichtung.Items.Add("Right")
-            If Bezeichnung = "rechts" Then
+            If Bezeichnung = "rechts" OrElse Bezeichnung = "Right" Then
                 cmbRichtung.Text = "Right"
             Else
                 cmbRichtung.Text = "Left"
