@@ -302,6 +302,7 @@ Partial Public Class frmInbetriebnahme
                         Case "Eigth Step" : Motor(Motornummer, 0).Schrittmodus = "Achtelschritt"
                         Case "Tenth Step" : Motor(Motornummer, 0).Schrittmodus = "Zehntelschritt"
                         Case "Sixteenth Step" : Motor(Motornummer, 0).Schrittmodus = "Sechzehntelschritt"
+                        Case "Vollschritt", "Halbschritt", "Viertelschritt", "Fünftelschritt", "Achtelschritt", "Zehntelschritt", "Sechzehntelschritt" : Motor(Motornummer, 0).Schrittmodus = cmbSchrittmodus.Text
                     End Select
                 End If
                 ' This runs only after a successful send and after the new step mode is stored, so
