@@ -26,6 +26,8 @@ Public Class frmReferenzfahrt
 		Linie = New System.Drawing.Pen(System.Drawing.Color.Black, 2)
 		Grafik = Me.CreateGraphics()
 		Grafik.DrawLine(Linie, 227, 50, 227, 338)
+		Linie.Dispose()
+		Grafik.Dispose()
 	End Sub
 	
 	''' <summary>
@@ -312,10 +314,19 @@ Public Class frmReferenzfahrt
                 btnintNormFreiVor.Visible = True
                 btnintNormStop.Visible = True
                 fraIntNorm.Visible = True
+                fraIntRef.Visible = True
+                btnintRefFreiRück.Visible = True
+                btnintRefFreiVor.Visible = True
                 fraIntRef.Location = New System.Drawing.Point(236, 160)
-                fraIntRef.Text = "Verhalten bei Referenzfahrt"
-                btnintRefFreiRück.Text = "Freifahren Rückwärts"
-                btnintRefFreiVor.Text = "Freifahren Vorwärts"
+                If Language = "D" Then
+                    fraIntRef.Text = "Verhalten bei Referenzfahrt"
+                    btnintRefFreiRück.Text = "Freifahren Rückwärts"
+                    btnintRefFreiVor.Text = "Freifahren Vorwärts"
+                Else
+                    fraIntRef.Text = "reference run behaviour"
+                    btnintRefFreiRück.Text = "free backwards"
+                    btnintRefFreiVor.Text = "free forwards"
+                End If
                 lblIntRef.Visible = True
                 If Language = "D" Then
                     ret = MessageBox.Show("Bitte die Daten erneut senden!", "Lanbenia-Munich", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -337,10 +348,19 @@ Public Class frmReferenzfahrt
                 btnintNormFreiVor.Visible = True
                 btnintNormStop.Visible = True
                 fraIntNorm.Visible = True
+                fraIntRef.Visible = True
+                btnintRefFreiRück.Visible = True
+                btnintRefFreiVor.Visible = True
                 fraIntRef.Location = New System.Drawing.Point(236, 160)
-                fraIntRef.Text = "Verhalten bei Referenzfahrt"
-                btnintRefFreiRück.Text = "Freifahren Rückwärts"
-                btnintRefFreiVor.Text = "Freifahren Vorwärts"
+                If Language = "D" Then
+                    fraIntRef.Text = "Verhalten bei Referenzfahrt"
+                    btnintRefFreiRück.Text = "Freifahren Rückwärts"
+                    btnintRefFreiVor.Text = "Freifahren Vorwärts"
+                Else
+                    fraIntRef.Text = "reference run behaviour"
+                    btnintRefFreiRück.Text = "free backwards"
+                    btnintRefFreiVor.Text = "free forwards"
+                End If
                 lblIntRef.Visible = True
                 If Language = "D" Then
                     ret = MessageBox.Show("Bitte die Daten erneut senden!", "Lanbenia-Munich", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -386,10 +406,19 @@ Public Class frmReferenzfahrt
                 btnintNormFreiVor.Visible = True
                 btnintNormStop.Visible = True
                 fraIntNorm.Visible = True
+                fraIntRef.Visible = True
+                btnintRefFreiRück.Visible = True
+                btnintRefFreiVor.Visible = True
                 fraIntRef.Location = New System.Drawing.Point(236, 160)
-                fraIntRef.Text = "Verhalten bei Referenzfahrt"
-                btnintRefFreiRück.Text = "Freifahren Rückwärts"
-                btnintRefFreiVor.Text = "Freifahren Vorwärts"
+                If Language = "D" Then
+                    fraIntRef.Text = "Verhalten bei Referenzfahrt"
+                    btnintRefFreiRück.Text = "Freifahren Rückwärts"
+                    btnintRefFreiVor.Text = "Freifahren Vorwärts"
+                Else
+                    fraIntRef.Text = "reference run behaviour"
+                    btnintRefFreiRück.Text = "free backwards"
+                    btnintRefFreiVor.Text = "free forwards"
+                End If
                 lblIntRef.Visible = True
                 If Language = "D" Then
                     ret = MessageBox.Show("Bitte die Daten erneut senden!", "Lanbenia-Munich", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -411,10 +440,19 @@ Public Class frmReferenzfahrt
                 btnintNormFreiVor.Visible = False
                 btnintNormStop.Visible = False
                 fraIntNorm.Visible = False
+                fraIntRef.Visible = True
+                btnintRefFreiRück.Visible = True
+                btnintRefFreiVor.Visible = True
                 fraIntRef.Location = New System.Drawing.Point(236, 88)
-                fraIntRef.Text = "Funktion Eingang 2"
-                btnintRefFreiRück.Text = "Referenzschalter"
-                btnintRefFreiVor.Text = "Eingang"
+                If Language = "D" Then
+                    fraIntRef.Text = "Funktion Eingang 2"
+                    btnintRefFreiRück.Text = "Referenzschalter"
+                    btnintRefFreiVor.Text = "Eingang"
+                Else
+                    fraIntRef.Text = "Input 2 function"
+                    btnintRefFreiRück.Text = "limit switch"
+                    btnintRefFreiVor.Text = "input"
+                End If
                 lblIntRef.Visible = False
 
                 If Language = "D" Then
