@@ -9,11 +9,17 @@ Partial Public Class frmReglereinstellungen
         Dim lowByte, highByte As Integer
         Dim Zähler As Integer
         Dim Version As String
-        ' Both buttons stay disabled until Schritt_Ende because the DoEvents loop below keeps
-        ' handling clicks. Otherwise a second click could re-enter this handler or reset the graph
-        ' while the port is open.
+        ' The buttons stay disabled until Schritt_Ende because the DoEvents loop below keeps
+        ' handling clicks. Otherwise a second click could re-enter this handler, reset the graph
+        ' or reopen the port while it is open.
         cmdTest.Enabled = False
         cmdLöschen.Enabled = False
+        cmdUeberlastÜbernehmen.Enabled = False
+        cmdÜbernehmen.Enabled = False
+        cmdStromreglerÜbernehmen.Enabled = False
+        cmdDrehzahlreglerÜbernehmen.Enabled = False
+        cmdPositionsreglerÜbernehmen.Enabled = False
+        cmdAuslesen.Enabled = False
         'Datenübertragung zum Schrittmotor starten
         Try
             Com.Timeout = 3000
@@ -158,7 +164,11 @@ Partial Public Class frmReglereinstellungen
 
         ' Kept as the divisor for scaling the read-back curve, so it must match the value sent on
         ' the next line.
-        iGeschwindigkeit = CInt(txtMaximalfrequenz.Text)
+        Try
+            iGeschwindigkeit = CInt(txtMaximalfrequenz.Text)
+        Catch Exep As Exception
+            GoTo Schritt_Ende
+        End Try
         If Not Maximalfrequenz_setzen(Motornummer, txtMaximalfrequenz.Text) Then GoTo Schritt_Ende
         If Not Rampe_setzen(Motornummer, txtRampe.Text) Then GoTo Schritt_Ende
 
@@ -195,8 +205,12 @@ Partial Public Class frmReglereinstellungen
                 Grafikdaten = altGrafikdaten
             End If
             'Umrechnung in U/min
-            highByte = CInt(Mid(Grafikdaten, 1, 3))
-            lowByte = CInt(Mid(Grafikdaten, 4, 3))
+            Try
+                highByte = CInt(Mid(Grafikdaten, 1, 3))
+                lowByte = CInt(Mid(Grafikdaten, 4, 3))
+            Catch Exep As Exception
+                GoTo Schritt_Ende
+            End Try
             ' Each reply holds two three-digit decimal fields: characters 1 to 3 are the high byte
             ' and 4 to 6 the low byte. A high byte above 128 marks a negative 16-bit value.
             If highByte > 128 Then
@@ -221,10 +235,16 @@ Partial Public Class frmReglereinstellungen
         Grafik_Zeichnen()
 Schritt_Ende:
         ' Every exit path, including a failed open, ends here. It closes the port if open and
-        ' re-enables both buttons.
+        ' re-enables the buttons.
         If Com.IsOpen Then Com.Close()
         cmdTest.Enabled = 1
         cmdLöschen.Enabled = 1
+        cmdUeberlastÜbernehmen.Enabled = 1
+        cmdÜbernehmen.Enabled = 1
+        cmdStromreglerÜbernehmen.Enabled = 1
+        cmdDrehzahlreglerÜbernehmen.Enabled = 1
+        cmdPositionsreglerÜbernehmen.Enabled = 1
+        cmdAuslesen.Enabled = 1
     End Sub
 
     ''' <summary>
@@ -276,6 +296,7 @@ Schritt_Ende:
         ' The line at y 66 lies 100 px above the baseline at 166, so a sample equal to the set
         ' maximum frequency (value 100) touches it.
         gr.DrawLine(stift, 2, 66, 502, 66)
+        stift.Dispose()
         Select Case Grafikzähler
             Case 1
                 'Rot
