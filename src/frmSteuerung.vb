@@ -151,6 +151,8 @@ Ausgang:
     End Sub
 
     Private Sub cmbSteuerung_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSteuerung.SelectedIndexChanged
+        Dim MeldungVorher As Boolean = SynchronMessage
+        SynchronMessage = False
         If cmbSteuerung.Text = "SMCI21-1" Then
             chkSynchronbetrieb.Visible = True
             If Motor(Motornummer, 0).Synchronbetrieb Then
@@ -161,6 +163,7 @@ Ausgang:
         Else
             chkSynchronbetrieb.Visible = False
         End If
+        SynchronMessage = MeldungVorher
     End Sub
 
     Private Sub chkSynchronbetrieb_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSynchronbetrieb.CheckedChanged
