@@ -61,7 +61,7 @@ Partial Module mdlComPort
                                 End If
                             End If
                         End If
-                    ElseIf (Asc(Mid(Status, 3, 1)) And 137) = 144 Then
+                    ElseIf (Asc(Mid(Status, 3, 1)) And 137) = 136 Then
                         If Language = "D" Then
                             Antwort = MessageBox.Show("Steuerung läuft im Takt-Richtungsmodus," & ControlChars.Lf & "Eingang 1 ist noch aktiv!", "Lanbenia-Munich", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Else
