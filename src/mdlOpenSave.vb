@@ -31,6 +31,7 @@ Module mdlOpenSave
             ' CreateSubKey opens the key if it already exists, so calling this again does not
             ' fail.
             SubKey = key.CreateSubKey("PDI_PORT")
+            SubKey.Close()
         Catch
             If Language = "D" Then
                 MessageBox.Show("Fehler beim Erstellen des Registrierungsschlüssels", "Lanbenia-Munich", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -48,6 +49,7 @@ Module mdlOpenSave
             SubKey = key.OpenSubKey("PDI_PORT", True)
             ' If the key is missing, SubKey is Nothing and the call ends in the message below.
             SubKey.SetValue("Portnummer", Nr)
+            SubKey.Close()
         Catch
             If Language = "D" Then
                 MessageBox.Show("Portnummer konnte nicht gespeichert werden")
@@ -66,6 +68,7 @@ Module mdlOpenSave
         Try
             SubKey = key.OpenSubKey("PDI_PORT", True)
             PortNr = SubKey.GetValue("Portnummer")
+            SubKey.Close()
             Portnummer_lesen = PortNr.ToString
         Catch
             ' A single space, not an empty string, marks a missing key or value, so callers must
@@ -83,6 +86,7 @@ Module mdlOpenSave
         Try
             SubKey = key.OpenSubKey("PDI_PORT", True)
             LgNr = SubKey.GetValue("Language")
+            SubKey.Close()
             Language_lesen = LgNr.ToString
         Catch e As Exception
             ' "-" marks a missing language value and is distinct from "D" or any other stored
@@ -99,6 +103,7 @@ Module mdlOpenSave
         Try
             SubKey = key.OpenSubKey("PDI_PORT", True)
             SubKey.SetValue("Language", LG)
+            SubKey.Close()
         Catch
             If Language = "D" Then
                 MessageBox.Show("Sprache konnte nicht gespeichert werden")
