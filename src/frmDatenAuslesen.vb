@@ -347,9 +347,9 @@ Partial Public Class frmDatenAuslesen
             Case "Schritte"
                 frmHauptmenue.DefInstance.txtPosition.Text = Tmp_Position.ToString()
             Case "Grad"
-                frmHauptmenue.DefInstance.txtPosition.Text = Schritte_in_Grad(Tmp_Position, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                frmHauptmenue.DefInstance.txtPosition.Text = Schritte_in_Grad(Tmp_Position, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
             Case "mm"
-                frmHauptmenue.DefInstance.txtPosition.Text = Schritte_in_mm(Tmp_Position, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                frmHauptmenue.DefInstance.txtPosition.Text = Schritte_in_mm(Tmp_Position, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
         End Select
 
         ProgressBar1.Value += 1

@@ -341,7 +341,7 @@ Partial Public Class frmInbetriebnahme
                         ' angle, gear, reduction and encoder line count. "N2" gives two decimals
                         ' with the current culture's separators: 1234.5 shows as "1,234.50" under
                         ' en-US and "1.234,50" under de-DE.
-                        frmHauptmenue.DefInstance.txtStrecke1.Text = Schritte_in_Grad(Motor(Motornummer, 1).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                        frmHauptmenue.DefInstance.txtStrecke1.Text = Schritte_in_Grad(Motor(Motornummer, 1).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                     End If
 
                     If Motor(Motornummer, 2).ReferenzfahrtExt Then
@@ -352,7 +352,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke2.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke2.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke2.Text = Schritte_in_Grad(Motor(Motornummer, 2).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                        frmHauptmenue.DefInstance.txtStrecke2.Text = Schritte_in_Grad(Motor(Motornummer, 2).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                     End If
 
                     If Motor(Motornummer, 3).ReferenzfahrtExt Then
@@ -363,7 +363,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke3.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke3.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke3.Text = Schritte_in_Grad(Motor(Motornummer, 3).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                        frmHauptmenue.DefInstance.txtStrecke3.Text = Schritte_in_Grad(Motor(Motornummer, 3).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                     End If
 
                     If Motor(Motornummer, 4).ReferenzfahrtExt Then
@@ -374,7 +374,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke4.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke4.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke4.Text = Schritte_in_Grad(Motor(Motornummer, 4).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                        frmHauptmenue.DefInstance.txtStrecke4.Text = Schritte_in_Grad(Motor(Motornummer, 4).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                     End If
 
                     If Motor(Motornummer, 5).ReferenzfahrtExt Then
@@ -385,7 +385,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke5.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke5.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke5.Text = Schritte_in_Grad(Motor(Motornummer, 5).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                        frmHauptmenue.DefInstance.txtStrecke5.Text = Schritte_in_Grad(Motor(Motornummer, 5).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                     End If
 
                     If Motor(Motornummer, 6).ReferenzfahrtExt Then
@@ -396,7 +396,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke6.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke6.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke6.Text = Schritte_in_Grad(Motor(Motornummer, 6).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                        frmHauptmenue.DefInstance.txtStrecke6.Text = Schritte_in_Grad(Motor(Motornummer, 6).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                     End If
 
                     If Motor(Motornummer, 7).ReferenzfahrtExt Then
@@ -407,7 +407,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke7.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke7.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke7.Text = Schritte_in_Grad(Motor(Motornummer, 7).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                        frmHauptmenue.DefInstance.txtStrecke7.Text = Schritte_in_Grad(Motor(Motornummer, 7).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                     End If
 
                     If Motor(Motornummer, 8).ReferenzfahrtExt Then
@@ -418,7 +418,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke8.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke8.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke8.Text = Schritte_in_Grad(Motor(Motornummer, 8).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                        frmHauptmenue.DefInstance.txtStrecke8.Text = Schritte_in_Grad(Motor(Motornummer, 8).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                     End If
 
                     If Motor(Motornummer, 9).ReferenzfahrtExt Then
@@ -429,7 +429,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke9.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke9.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke9.Text = Schritte_in_Grad(Motor(Motornummer, 9).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                        frmHauptmenue.DefInstance.txtStrecke9.Text = Schritte_in_Grad(Motor(Motornummer, 9).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                     End If
 
                     If Motor(Motornummer, 10).ReferenzfahrtExt Then
@@ -440,7 +440,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke10.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke10.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke10.Text = Schritte_in_Grad(Motor(Motornummer, 10).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                        frmHauptmenue.DefInstance.txtStrecke10.Text = Schritte_in_Grad(Motor(Motornummer, 10).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                     End If
 
                     If Motor(Motornummer, 11).ReferenzfahrtExt Then
@@ -451,7 +451,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke11.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke11.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke11.Text = Schritte_in_Grad(Motor(Motornummer, 11).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                        frmHauptmenue.DefInstance.txtStrecke11.Text = Schritte_in_Grad(Motor(Motornummer, 11).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                     End If
 
                     If Motor(Motornummer, 12).ReferenzfahrtExt Then
@@ -462,7 +462,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke12.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke12.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke12.Text = Schritte_in_Grad(Motor(Motornummer, 12).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                        frmHauptmenue.DefInstance.txtStrecke12.Text = Schritte_in_Grad(Motor(Motornummer, 12).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                     End If
 
                     If Motor(Motornummer, 13).ReferenzfahrtExt Then
@@ -473,7 +473,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke13.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke13.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke13.Text = Schritte_in_Grad(Motor(Motornummer, 13).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                        frmHauptmenue.DefInstance.txtStrecke13.Text = Schritte_in_Grad(Motor(Motornummer, 13).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                     End If
 
                     If Motor(Motornummer, 14).ReferenzfahrtExt Then
@@ -484,7 +484,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke14.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke14.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke14.Text = Schritte_in_Grad(Motor(Motornummer, 14).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                        frmHauptmenue.DefInstance.txtStrecke14.Text = Schritte_in_Grad(Motor(Motornummer, 14).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                     End If
 
                     If Motor(Motornummer, 15).ReferenzfahrtExt Then
@@ -495,7 +495,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke15.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke15.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke15.Text = Schritte_in_Grad(Motor(Motornummer, 15).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                        frmHauptmenue.DefInstance.txtStrecke15.Text = Schritte_in_Grad(Motor(Motornummer, 15).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                     End If
 
                     If Motor(Motornummer, 16).ReferenzfahrtExt Then
@@ -506,7 +506,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke16.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke16.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke16.Text = Schritte_in_Grad(Motor(Motornummer, 16).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                        frmHauptmenue.DefInstance.txtStrecke16.Text = Schritte_in_Grad(Motor(Motornummer, 16).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                     End If
 
                 ' This case has no Language branch; the label reads "mm" in both languages. Unlike
@@ -545,7 +545,7 @@ Partial Public Class frmInbetriebnahme
                         ' argument. The argument order differs between Schritte_in_Grad and
                         ' Schritte_in_mm, so keep it as it is when copying a call. "N3" shows
                         ' three decimals, for example 12.3456 as "12.346" under en-US.
-                        frmHauptmenue.DefInstance.txtStrecke1.Text = Schritte_in_mm(Motor(Motornummer, 1).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                        frmHauptmenue.DefInstance.txtStrecke1.Text = Schritte_in_mm(Motor(Motornummer, 1).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                     End If
 
                     If Motor(Motornummer, 2).ReferenzfahrtExt Then
@@ -556,7 +556,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke2.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke2.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke2.Text = Schritte_in_mm(Motor(Motornummer, 2).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                        frmHauptmenue.DefInstance.txtStrecke2.Text = Schritte_in_mm(Motor(Motornummer, 2).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                     End If
 
                     If Motor(Motornummer, 3).ReferenzfahrtExt Then
@@ -567,7 +567,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke3.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke3.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke3.Text = Schritte_in_mm(Motor(Motornummer, 3).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                        frmHauptmenue.DefInstance.txtStrecke3.Text = Schritte_in_mm(Motor(Motornummer, 3).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                     End If
 
                     If Motor(Motornummer, 4).ReferenzfahrtExt Then
@@ -578,7 +578,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke4.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke4.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke4.Text = Schritte_in_mm(Motor(Motornummer, 4).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                        frmHauptmenue.DefInstance.txtStrecke4.Text = Schritte_in_mm(Motor(Motornummer, 4).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                     End If
 
                     If Motor(Motornummer, 5).ReferenzfahrtExt Then
@@ -589,7 +589,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke5.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke5.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke5.Text = Schritte_in_mm(Motor(Motornummer, 5).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                        frmHauptmenue.DefInstance.txtStrecke5.Text = Schritte_in_mm(Motor(Motornummer, 5).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                     End If
 
                     If Motor(Motornummer, 6).ReferenzfahrtExt Then
@@ -600,7 +600,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke6.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke6.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke6.Text = Schritte_in_mm(Motor(Motornummer, 6).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                        frmHauptmenue.DefInstance.txtStrecke6.Text = Schritte_in_mm(Motor(Motornummer, 6).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                     End If
 
                     If Motor(Motornummer, 7).ReferenzfahrtExt Then
@@ -611,7 +611,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke7.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke7.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke7.Text = Schritte_in_mm(Motor(Motornummer, 7).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                        frmHauptmenue.DefInstance.txtStrecke7.Text = Schritte_in_mm(Motor(Motornummer, 7).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                     End If
 
                     If Motor(Motornummer, 8).ReferenzfahrtExt Then
@@ -622,7 +622,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke8.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke8.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke8.Text = Schritte_in_mm(Motor(Motornummer, 8).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                        frmHauptmenue.DefInstance.txtStrecke8.Text = Schritte_in_mm(Motor(Motornummer, 8).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                     End If
 
                     If Motor(Motornummer, 9).ReferenzfahrtExt Then
@@ -633,7 +633,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke9.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke9.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke9.Text = Schritte_in_mm(Motor(Motornummer, 9).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                        frmHauptmenue.DefInstance.txtStrecke9.Text = Schritte_in_mm(Motor(Motornummer, 9).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                     End If
 
                     If Motor(Motornummer, 10).ReferenzfahrtExt Then
@@ -644,7 +644,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke10.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke10.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke10.Text = Schritte_in_mm(Motor(Motornummer, 10).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                        frmHauptmenue.DefInstance.txtStrecke10.Text = Schritte_in_mm(Motor(Motornummer, 10).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                     End If
 
                     If Motor(Motornummer, 11).ReferenzfahrtExt Then
@@ -655,7 +655,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke11.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke11.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke11.Text = Schritte_in_mm(Motor(Motornummer, 11).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                        frmHauptmenue.DefInstance.txtStrecke11.Text = Schritte_in_mm(Motor(Motornummer, 11).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                     End If
 
                     If Motor(Motornummer, 12).ReferenzfahrtExt Then
@@ -666,7 +666,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke12.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke12.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke12.Text = Schritte_in_mm(Motor(Motornummer, 12).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                        frmHauptmenue.DefInstance.txtStrecke12.Text = Schritte_in_mm(Motor(Motornummer, 12).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                     End If
 
                     If Motor(Motornummer, 13).ReferenzfahrtExt Then
@@ -677,7 +677,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke13.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke13.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke13.Text = Schritte_in_mm(Motor(Motornummer, 13).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                        frmHauptmenue.DefInstance.txtStrecke13.Text = Schritte_in_mm(Motor(Motornummer, 13).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                     End If
 
                     If Motor(Motornummer, 14).ReferenzfahrtExt Then
@@ -688,7 +688,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke14.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke14.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke14.Text = Schritte_in_mm(Motor(Motornummer, 14).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                        frmHauptmenue.DefInstance.txtStrecke14.Text = Schritte_in_mm(Motor(Motornummer, 14).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                     End If
 
                     If Motor(Motornummer, 15).ReferenzfahrtExt Then
@@ -699,7 +699,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke15.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke15.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke15.Text = Schritte_in_mm(Motor(Motornummer, 15).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                        frmHauptmenue.DefInstance.txtStrecke15.Text = Schritte_in_mm(Motor(Motornummer, 15).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                     End If
 
                     If Motor(Motornummer, 16).ReferenzfahrtExt Then
@@ -710,7 +710,7 @@ Partial Public Class frmInbetriebnahme
                         frmHauptmenue.DefInstance.txtStrecke16.Text = "I"
                     Else
                         frmHauptmenue.DefInstance.lblEinheitStrecke16.Visible = True
-                        frmHauptmenue.DefInstance.txtStrecke16.Text = Schritte_in_mm(Motor(Motornummer, 16).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                        frmHauptmenue.DefInstance.txtStrecke16.Text = Schritte_in_mm(Motor(Motornummer, 16).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                     End If
             End Select
         End If
@@ -747,14 +747,14 @@ Partial Public Class frmInbetriebnahme
                 ' distances in degrees above use "N2". The same step value can therefore show one
                 ' more decimal here than in a distance box. For example, 90.4567 shows as "90.457"
                 ' here and "90.46" there.
-                frmHauptmenue.DefInstance.txtPosition.Text = Schritte_in_Grad(Motor(Motornummer, 0).IstPosition, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                frmHauptmenue.DefInstance.txtPosition.Text = Schritte_in_Grad(Motor(Motornummer, 0).IstPosition, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
 				
 			Case "mm"
                 frmHauptmenue.DefInstance.lblEinheitPosition.Text = "mm"
                 ' This uses the same row 0 parameters and the same argument order as the distance
                 ' conversion in the "mm" case, applied to IstPosition instead of a stored
                 ' distance.
-                frmHauptmenue.DefInstance.txtPosition.Text = Schritte_in_mm(Motor(Motornummer, 0).IstPosition, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                frmHauptmenue.DefInstance.txtPosition.Text = Schritte_in_mm(Motor(Motornummer, 0).IstPosition, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
 		End Select
 		
 		' The flag is restored only after both the distance block and the position block have

@@ -1103,7 +1103,7 @@ Ende:
                     ' from the set row. "N2" adds the current culture's group separator and two
                     ' decimals. For example, 1234.5 becomes "1,234.50" under an English culture
                     ' and "1.234,50" under a German one.
-                    frmHauptmenue.DefInstance.txtStrecke1.Text = Schritte_in_Grad(Motor(Motornummer, 1).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                    frmHauptmenue.DefInstance.txtStrecke1.Text = Schritte_in_Grad(Motor(Motornummer, 1).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                 End If
                 ' Satz 2:
                 If Motor(Motornummer, 2).ReferenzfahrtExt = True Then
@@ -1114,7 +1114,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke2.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke2.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke2.Text = Schritte_in_Grad(Motor(Motornummer, 2).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                    frmHauptmenue.DefInstance.txtStrecke2.Text = Schritte_in_Grad(Motor(Motornummer, 2).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                 End If
                 ' Satz 3:
                 If Motor(Motornummer, 3).ReferenzfahrtExt = True Then
@@ -1125,7 +1125,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke3.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke3.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke3.Text = Schritte_in_Grad(Motor(Motornummer, 3).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                    frmHauptmenue.DefInstance.txtStrecke3.Text = Schritte_in_Grad(Motor(Motornummer, 3).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                 End If
                 ' Satz 4:
                 If Motor(Motornummer, 4).ReferenzfahrtExt = True Then
@@ -1136,7 +1136,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke4.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke4.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke4.Text = Schritte_in_Grad(Motor(Motornummer, 4).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                    frmHauptmenue.DefInstance.txtStrecke4.Text = Schritte_in_Grad(Motor(Motornummer, 4).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                 End If
                 ' Satz 5:
                 If Motor(Motornummer, 5).ReferenzfahrtExt = True Then
@@ -1147,7 +1147,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke5.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke5.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke5.Text = Schritte_in_Grad(Motor(Motornummer, 5).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                    frmHauptmenue.DefInstance.txtStrecke5.Text = Schritte_in_Grad(Motor(Motornummer, 5).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                 End If
                 ' Satz 6:
                 If Motor(Motornummer, 6).ReferenzfahrtExt = True Then
@@ -1158,7 +1158,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke6.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke6.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke6.Text = Schritte_in_Grad(Motor(Motornummer, 6).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                    frmHauptmenue.DefInstance.txtStrecke6.Text = Schritte_in_Grad(Motor(Motornummer, 6).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                 End If
                 ' Satz 7:
                 If Motor(Motornummer, 7).ReferenzfahrtExt = True Then
@@ -1169,7 +1169,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke7.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke7.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke7.Text = Schritte_in_Grad(Motor(Motornummer, 7).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                    frmHauptmenue.DefInstance.txtStrecke7.Text = Schritte_in_Grad(Motor(Motornummer, 7).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                 End If
                 ' Satz 8:
                 If Motor(Motornummer, 8).ReferenzfahrtExt = True Then
@@ -1180,7 +1180,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke8.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke8.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke8.Text = Schritte_in_Grad(Motor(Motornummer, 8).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                    frmHauptmenue.DefInstance.txtStrecke8.Text = Schritte_in_Grad(Motor(Motornummer, 8).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                 End If
                 ' Satz 9:
                 If Motor(Motornummer, 9).ReferenzfahrtExt = True Then
@@ -1191,7 +1191,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke9.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke9.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke9.Text = Schritte_in_Grad(Motor(Motornummer, 9).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                    frmHauptmenue.DefInstance.txtStrecke9.Text = Schritte_in_Grad(Motor(Motornummer, 9).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                 End If
                 ' Satz 10:
                 If Motor(Motornummer, 10).ReferenzfahrtExt = True Then
@@ -1202,7 +1202,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke10.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke10.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke10.Text = Schritte_in_Grad(Motor(Motornummer, 10).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                    frmHauptmenue.DefInstance.txtStrecke10.Text = Schritte_in_Grad(Motor(Motornummer, 10).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                 End If
                 ' Satz 11:
                 If Motor(Motornummer, 11).ReferenzfahrtExt = True Then
@@ -1213,7 +1213,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke11.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke11.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke11.Text = Schritte_in_Grad(Motor(Motornummer, 11).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                    frmHauptmenue.DefInstance.txtStrecke11.Text = Schritte_in_Grad(Motor(Motornummer, 11).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                 End If
                 ' Satz 12:
                 If Motor(Motornummer, 12).ReferenzfahrtExt = True Then
@@ -1224,7 +1224,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke12.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke12.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke12.Text = Schritte_in_Grad(Motor(Motornummer, 12).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                    frmHauptmenue.DefInstance.txtStrecke12.Text = Schritte_in_Grad(Motor(Motornummer, 12).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                 End If
                 ' Satz 13:
                 If Motor(Motornummer, 13).ReferenzfahrtExt = True Then
@@ -1235,7 +1235,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke13.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke13.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke13.Text = Schritte_in_Grad(Motor(Motornummer, 13).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                    frmHauptmenue.DefInstance.txtStrecke13.Text = Schritte_in_Grad(Motor(Motornummer, 13).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                 End If
                 ' Satz 14:
                 If Motor(Motornummer, 14).ReferenzfahrtExt = True Then
@@ -1246,7 +1246,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke14.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke14.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke14.Text = Schritte_in_Grad(Motor(Motornummer, 14).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                    frmHauptmenue.DefInstance.txtStrecke14.Text = Schritte_in_Grad(Motor(Motornummer, 14).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                 End If
                 ' Satz 15:
                 If Motor(Motornummer, 15).ReferenzfahrtExt = True Then
@@ -1257,7 +1257,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke15.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke15.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke15.Text = Schritte_in_Grad(Motor(Motornummer, 15).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                    frmHauptmenue.DefInstance.txtStrecke15.Text = Schritte_in_Grad(Motor(Motornummer, 15).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                 End If
                 ' Satz 16:
                 If Motor(Motornummer, 16).ReferenzfahrtExt = True Then
@@ -1268,7 +1268,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke16.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke16.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke16.Text = Schritte_in_Grad(Motor(Motornummer, 16).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N2")
+                    frmHauptmenue.DefInstance.txtStrecke16.Text = Schritte_in_Grad(Motor(Motornummer, 16).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N2")
                 End If
 
             Case "mm"
@@ -1301,7 +1301,7 @@ Ende:
                     ' "N3" gives three decimals, for example 12.3456 becomes "12.346". This path
                     ' runs only when EinheitSchritte is "mm", and cmdOK_Click then has required a
                     ' feed constant greater than 0.
-                    frmHauptmenue.DefInstance.txtStrecke1.Text = Schritte_in_mm(Motor(Motornummer, 1).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                    frmHauptmenue.DefInstance.txtStrecke1.Text = Schritte_in_mm(Motor(Motornummer, 1).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                 End If
                 ' Satz 2:
                 If Motor(Motornummer, 2).ReferenzfahrtExt = True Then
@@ -1312,7 +1312,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke2.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke2.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke2.Text = Schritte_in_mm(Motor(Motornummer, 2).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                    frmHauptmenue.DefInstance.txtStrecke2.Text = Schritte_in_mm(Motor(Motornummer, 2).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                 End If
                 ' Satz 3:
                 If Motor(Motornummer, 3).ReferenzfahrtExt = True Then
@@ -1323,7 +1323,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke3.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke3.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke3.Text = Schritte_in_mm(Motor(Motornummer, 3).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                    frmHauptmenue.DefInstance.txtStrecke3.Text = Schritte_in_mm(Motor(Motornummer, 3).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                 End If
                 ' Satz 4:
                 If Motor(Motornummer, 4).ReferenzfahrtExt = True Then
@@ -1334,7 +1334,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke4.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke4.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke4.Text = Schritte_in_mm(Motor(Motornummer, 4).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                    frmHauptmenue.DefInstance.txtStrecke4.Text = Schritte_in_mm(Motor(Motornummer, 4).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                 End If
                 ' Satz 5:
                 If Motor(Motornummer, 5).ReferenzfahrtExt = True Then
@@ -1345,7 +1345,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke5.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke5.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke5.Text = Schritte_in_mm(Motor(Motornummer, 5).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                    frmHauptmenue.DefInstance.txtStrecke5.Text = Schritte_in_mm(Motor(Motornummer, 5).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                 End If
                 ' Satz 6:
                 If Motor(Motornummer, 6).ReferenzfahrtExt = True Then
@@ -1356,7 +1356,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke6.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke6.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke6.Text = Schritte_in_mm(Motor(Motornummer, 6).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                    frmHauptmenue.DefInstance.txtStrecke6.Text = Schritte_in_mm(Motor(Motornummer, 6).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                 End If
                 ' Satz 7:
                 If Motor(Motornummer, 7).ReferenzfahrtExt = True Then
@@ -1367,7 +1367,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke7.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke7.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke7.Text = Schritte_in_mm(Motor(Motornummer, 7).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                    frmHauptmenue.DefInstance.txtStrecke7.Text = Schritte_in_mm(Motor(Motornummer, 7).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                 End If
                 ' Satz 8:
                 If Motor(Motornummer, 8).ReferenzfahrtExt = True Then
@@ -1378,7 +1378,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke8.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke8.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke8.Text = Schritte_in_mm(Motor(Motornummer, 8).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                    frmHauptmenue.DefInstance.txtStrecke8.Text = Schritte_in_mm(Motor(Motornummer, 8).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                 End If
                 ' Satz 9:
                 If Motor(Motornummer, 9).ReferenzfahrtExt = True Then
@@ -1389,7 +1389,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke9.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke9.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke9.Text = Schritte_in_mm(Motor(Motornummer, 9).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                    frmHauptmenue.DefInstance.txtStrecke9.Text = Schritte_in_mm(Motor(Motornummer, 9).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                 End If
                 ' Satz 10:
                 If Motor(Motornummer, 10).ReferenzfahrtExt = True Then
@@ -1400,7 +1400,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke10.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke10.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke10.Text = Schritte_in_mm(Motor(Motornummer, 10).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                    frmHauptmenue.DefInstance.txtStrecke10.Text = Schritte_in_mm(Motor(Motornummer, 10).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                 End If
                 ' Satz 11:
                 If Motor(Motornummer, 11).ReferenzfahrtExt = True Then
@@ -1411,7 +1411,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke11.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke11.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke11.Text = Schritte_in_mm(Motor(Motornummer, 11).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                    frmHauptmenue.DefInstance.txtStrecke11.Text = Schritte_in_mm(Motor(Motornummer, 11).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                 End If
                 ' Satz 12:
                 If Motor(Motornummer, 12).ReferenzfahrtExt = True Then
@@ -1422,7 +1422,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke12.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke12.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke12.Text = Schritte_in_mm(Motor(Motornummer, 12).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                    frmHauptmenue.DefInstance.txtStrecke12.Text = Schritte_in_mm(Motor(Motornummer, 12).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                 End If
                 ' Satz 13:
                 If Motor(Motornummer, 13).ReferenzfahrtExt = True Then
@@ -1433,7 +1433,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke13.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke13.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke13.Text = Schritte_in_mm(Motor(Motornummer, 13).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                    frmHauptmenue.DefInstance.txtStrecke13.Text = Schritte_in_mm(Motor(Motornummer, 13).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                 End If
                 ' Satz 14:
                 If Motor(Motornummer, 14).ReferenzfahrtExt = True Then
@@ -1444,7 +1444,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke14.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke14.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke14.Text = Schritte_in_mm(Motor(Motornummer, 14).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                    frmHauptmenue.DefInstance.txtStrecke14.Text = Schritte_in_mm(Motor(Motornummer, 14).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                 End If
                 ' Satz 15:
                 If Motor(Motornummer, 15).ReferenzfahrtExt = True Then
@@ -1455,7 +1455,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke15.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke15.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke15.Text = Schritte_in_mm(Motor(Motornummer, 15).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                    frmHauptmenue.DefInstance.txtStrecke15.Text = Schritte_in_mm(Motor(Motornummer, 15).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                 End If
                 ' Satz 16:
                 If Motor(Motornummer, 16).ReferenzfahrtExt = True Then
@@ -1466,7 +1466,7 @@ Ende:
                     frmHauptmenue.DefInstance.txtStrecke16.Text = "I"
                 Else
                     frmHauptmenue.DefInstance.lblEinheitStrecke16.Visible = True
-                    frmHauptmenue.DefInstance.txtStrecke16.Text = Schritte_in_mm(Motor(Motornummer, 16).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                    frmHauptmenue.DefInstance.txtStrecke16.Text = Schritte_in_mm(Motor(Motornummer, 16).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
                 End If
         End Select
 
@@ -1488,10 +1488,10 @@ Ende:
                     frmHauptmenue.DefInstance.lblEinheitPosition.Text = "Deg."
                 End If
                 ' The position in degrees uses three decimals, one more than the set fields above.
-                frmHauptmenue.DefInstance.txtPosition.Text = Schritte_in_Grad(Motor(Motornummer, 0).IstPosition, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                frmHauptmenue.DefInstance.txtPosition.Text = Schritte_in_Grad(Motor(Motornummer, 0).IstPosition, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
             Case "mm"
                 frmHauptmenue.DefInstance.lblEinheitPosition.Text = "mm"
-                frmHauptmenue.DefInstance.txtPosition.Text = Schritte_in_mm(Motor(Motornummer, 0).IstPosition, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl).ToString("N3")
+                frmHauptmenue.DefInstance.txtPosition.Text = Schritte_in_mm(Motor(Motornummer, 0).IstPosition, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
         End Select
         NeuBerechnen = True
     End Sub
