@@ -62,6 +62,15 @@ Public Class EinstellungenTests
                Neu_und_auslesen(f)
                Assert.Equal(300, Motor(1, 0).Umkehrspiel)
            End Sub)
+        ' DMCI62: vier Zählschritte je Encoderstrich, wie das Hauptfenster sie umrechnet
+        Steuerung_starten("--typ C2")
+        Ui(Sub()
+               Motor(1, 0).Steuerung = "DMCI62"
+               Motor(1, 0).EinheitSchritte = "Grad"
+               Fenster(Of frmMaschineneinstellungen)(f.mnuMaschineneinstellungen).cmdOK.PerformClick()
+               Assert.Equal("DMCI62", Motor(1, 0).Steuerung)
+               Assert.Equal(Schritte_in_Grad(Motor(1, 1).Schritte, "", 0, Motor(1, 0).Getriebe, Motor(1, 0).Untersetzung, Motor(1, 0).Encoderstrichzahl * 4), CDbl(f.txtStrecke1.Text), 6)
+           End Sub)
     End Sub
 
     <Fact>
@@ -81,6 +90,16 @@ Public Class EinstellungenTests
                i.Close()
                Neu_und_auslesen(f)
                Assert.Equal({"Viertelschritt", "50", "25"}, {Motor(1, 0).Schrittmodus, CStr(Motor(1, 0).Phasenstrom), CStr(Motor(1, 0).Stromabsenkung)})
+               ' nach dem Versionswechsel stehen deutsche Schrittmodi in der Liste, auch auf Englisch
+               f.mnuSpracheEnglisch.PerformClick()
+               Motor(1, 0).Steuerung = "PD4-I-V1"
+               i = Fenster(Of frmInbetriebnahme)(f.mnuInbetriebnahme)
+               i.cmdSchrittmodus.PerformClick()
+               i.cmbSchrittmodus.Text = "Achtelschritt"
+               i.cmdSchrittmodus.PerformClick()
+               Assert.Equal("Achtelschritt", Motor(1, 0).Schrittmodus)
+               i.Close()
+               f.mnuSpracheDeutsch.PerformClick()
            End Sub)
     End Sub
 

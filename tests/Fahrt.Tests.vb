@@ -149,8 +149,30 @@ Public Class FahrtTests
                Assert.Empty(Meldungen)
                Assert.Equal(Vorher, Sätze())
                Assert.Equal("70001", f.txtStrecke1.Text)
+               f.mnuDateiNeu.PerformClick()
            End Sub)
+        ' hält die Steuerung mitten im Auslesen der Sätze an: das Auslesen endet mit der Meldung und schließt die Schnittstelle
+        Dim Pid As Integer = CInt(Process.Start(New ProcessStartInfo("pgrep", "-f Steuerung.exe") With {.RedirectStandardOutput = True, .UseShellExecute = False}).StandardOutput.ReadLine())
+        Dim Neu As Double = Motor(1, 1).Schritte
+        Dim Anhalten = Threading.Tasks.Task.Run(Sub()
+                                                    Do Until Motor(1, 1).Schritte <> Neu
+                                                        Sleep(1)
+                                                    Loop
+                                                    kill(Pid, 19)
+                                                End Sub)
+        Try
+            Ui(Sub()
+                   f.cmdDatenAuslesen.PerformClick()
+                   Assert.Contains("Kommunikationsfehler!", Meldungen)
+                   Assert.False(Com.IsOpen)
+               End Sub)
+        Finally
+            kill(Pid, 18)
+            Steuerung_starten()
+        End Try
     End Sub
+
+    Private Declare Function kill Lib "libc" (ByVal pid As Integer, ByVal sig As Integer) As Integer
 
     Private Shared Function Sätze() As String()
         Return Enumerable.Range(1, 16).Select(Function(n) String.Join("|", Motor(1, n).Positionierart, Motor(1, n).Schritte, Motor(1, n).Startfrequenz,

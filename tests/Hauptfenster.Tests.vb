@@ -233,6 +233,10 @@ Public Class HauptfensterTests
     Public Sub Sprache_schaltet_die_Beschriftung_um_und_wird_gespeichert()
         Dim f As frmHauptmenue = Hauptfenster()
         Ui(Sub()
+               ' die gewählte Richtung bleibt, auch wenn dieselbe Sprache noch einmal gewählt wird
+               f.cmbRichtung.Text = "rechts"
+               f.mnuSpracheDeutsch.PerformClick()
+               Assert.Equal({"rechts", "rechts"}, {f.cmbRichtung.Text, Motor(1, 1).Richtung})
                f.mnuSpracheEnglisch.PerformClick()
                Assert.Equal("Store Data", f.cmdDatenSpeichern.Text)
                Assert.Equal("Route Graph Record 1", f.lblStreckengrafik.Text)
