@@ -1,7 +1,7 @@
 Imports System.Linq
 Imports System.Threading.Thread
 
-''' <summary>The settings windows (jobs.md 22–31), each opened by its menu item as the main window does.</summary>
+''' <summary>The settings windows, each opened by its menu item as the main window does.</summary>
 <Collection("Programm")>
 Public Class EinstellungenTests
     Private Shared Function Fenster(Of T As Form)(ByVal Menü As MenuItem) As T

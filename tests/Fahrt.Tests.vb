@@ -1,7 +1,7 @@
 Imports System.Linq
 Imports System.Threading.Thread
 
-''' <summary>Jobs that run the controller from the main window (jobs.md 10–17) and the rules they rest on.</summary>
+''' <summary>Jobs that run the controller from the main window and the rules they rest on.</summary>
 <Collection("Programm")>
 Public Class FahrtTests
     Private Shared Function Knöpfe(ByVal f As frmHauptmenue) As String()

@@ -1,6 +1,6 @@
 Imports System.Linq
 
-''' <summary>The main window's jobs that do not talk to the controller (jobs.md 1–9, 18–21).</summary>
+''' <summary>The main window's jobs that do not talk to the controller.</summary>
 <Collection("Programm")>
 Public Class HauptfensterTests
     ''' <summary>Answers a file dialog of Mono's with the given path.</summary>
