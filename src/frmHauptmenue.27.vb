@@ -158,68 +158,68 @@ Partial Public Class frmHauptmenue
         End If
         If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             Pfad = SaveFileDialog1.FileName
-            Dim Leserichtung As System.IO.StreamWriter
+            Dim Schreibrichtung As System.IO.StreamWriter
             Dim Zeilencounter1 As Integer
             Dim Zeilencounter2 As Integer
             ' CreateText replaces an existing file, so each save rewrites the complete
             ' configuration.
-            Leserichtung = System.IO.File.CreateText(Pfad)
+            Schreibrichtung = System.IO.File.CreateText(Pfad)
             ' File layout, shared with DateiSpeichern and DateiOeffnen: for each of the 16 motors,
             ' 31 setting lines from index 0, then 16 records of 12 lines each. That is 31 + 16 ×
             ' 12 = 223 lines per motor and 3568 lines in all. The file has no header, count or
             ' field names, so a field added or moved here must go in at the same position in all
             ' three routines.
             For Zeilencounter1 = 1 To 16
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Steuerung)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Betriebsmodus)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Schrittmodus)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Phasenstrom)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Stromabsenkung)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).EinheitSchritte)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Vorschubkonstante)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Untersetzung)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Getriebe)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).EinheitGeschwindigkeit)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).EinheitPosition)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).IstPosition)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Endschaltertyp)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).EndschalterverhaltenExt)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).EndschalterverhaltenInt)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).EndschalterverhaltenBetrExt)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).EndschalterverhaltenBetrInt)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Umkehrspiel)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Schrittwinkel)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Stromgrenze)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Polpaarzahl)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Encoderstrichzahl)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Istwertglättung)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).I_P)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).I_I)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).D_P)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).D_I)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).P_P)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).P_V)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Ueberlastgrenze)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Ueberlastdauer)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Steuerung)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Betriebsmodus)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Schrittmodus)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Phasenstrom)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Stromabsenkung)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).EinheitSchritte)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Vorschubkonstante)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Untersetzung)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Getriebe)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).EinheitGeschwindigkeit)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).EinheitPosition)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).IstPosition)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Endschaltertyp)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).EndschalterverhaltenExt)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).EndschalterverhaltenInt)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).EndschalterverhaltenBetrExt)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).EndschalterverhaltenBetrInt)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Umkehrspiel)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Schrittwinkel)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Stromgrenze)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Polpaarzahl)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Encoderstrichzahl)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Istwertglättung)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).I_P)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).I_I)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).D_P)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).D_I)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).P_P)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).P_V)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Ueberlastgrenze)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Ueberlastdauer)
 
 
                 ' Record indices run from 1 to 16; index 0 holds the motor settings written above.
                 For Zeilencounter2 = 1 To 16
-                    Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Positionierart)
-                    Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Schritte)
-                    Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Startfrequenz)
-                    Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Maximalfrequenz1)
-                    Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Maximalfrequenz2)
-                    Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Rampe)
-                    Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Richtung)
-                    Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Richtungsumkehr)
-                    Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).ReferenzfahrtExt)
-                    Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).ReferenzfahrtInt)
-                    Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Satzdurchgänge)
-                    Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Satzpause)
+                    Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Positionierart)
+                    Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Schritte)
+                    Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Startfrequenz)
+                    Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Maximalfrequenz1)
+                    Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Maximalfrequenz2)
+                    Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Rampe)
+                    Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Richtung)
+                    Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Richtungsumkehr)
+                    Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).ReferenzfahrtExt)
+                    Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).ReferenzfahrtInt)
+                    Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Satzdurchgänge)
+                    Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Satzpause)
                 Next
             Next
-            Leserichtung.Close()
+            Schreibrichtung.Close()
         End If
         ' This also runs on cancel, leaving the title at the untitled name set above.
         Me.Text = "Lanbenia-Munich      " & Pfad
@@ -230,61 +230,61 @@ Partial Public Class frmHauptmenue
         ' characters of the "Lanbenia-Munich      " prefix that is set after each save and load,
         ' and it must change together with that prefix.
         Pfad = Mid(Me.Text, 22, Len(Me.Text))
-        Dim Leserichtung As System.IO.StreamWriter
+        Dim Schreibrichtung As System.IO.StreamWriter
         Dim Zeilencounter1 As Integer
         Dim Zeilencounter2 As Integer
-        Leserichtung = System.IO.File.CreateText(Pfad)
+        Schreibrichtung = System.IO.File.CreateText(Pfad)
         ' Same field order as DateiSpeichernUnter; see the layout note there.
         For Zeilencounter1 = 1 To 16
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Steuerung)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Betriebsmodus)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Schrittmodus)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Phasenstrom)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Stromabsenkung)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).EinheitSchritte)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Vorschubkonstante)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Untersetzung)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Getriebe)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).EinheitGeschwindigkeit)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).EinheitPosition)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).IstPosition)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Endschaltertyp)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).EndschalterverhaltenExt)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).EndschalterverhaltenInt)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).EndschalterverhaltenBetrExt)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).EndschalterverhaltenBetrInt)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Umkehrspiel)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Schrittwinkel)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Stromgrenze)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Polpaarzahl)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Encoderstrichzahl)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Istwertglättung)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).I_P)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).I_I)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).D_P)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).D_I)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).P_P)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).P_V)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Ueberlastgrenze)
-            Leserichtung.WriteLine(Motor(Zeilencounter1, 0).Ueberlastdauer)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Steuerung)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Betriebsmodus)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Schrittmodus)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Phasenstrom)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Stromabsenkung)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).EinheitSchritte)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Vorschubkonstante)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Untersetzung)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Getriebe)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).EinheitGeschwindigkeit)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).EinheitPosition)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).IstPosition)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Endschaltertyp)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).EndschalterverhaltenExt)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).EndschalterverhaltenInt)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).EndschalterverhaltenBetrExt)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).EndschalterverhaltenBetrInt)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Umkehrspiel)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Schrittwinkel)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Stromgrenze)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Polpaarzahl)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Encoderstrichzahl)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Istwertglättung)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).I_P)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).I_I)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).D_P)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).D_I)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).P_P)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).P_V)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Ueberlastgrenze)
+            Schreibrichtung.WriteLine(Motor(Zeilencounter1, 0).Ueberlastdauer)
 
 
             For Zeilencounter2 = 1 To 16
-                Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Positionierart)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Schritte)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Startfrequenz)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Maximalfrequenz1)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Maximalfrequenz2)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Rampe)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Richtung)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Richtungsumkehr)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).ReferenzfahrtExt)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).ReferenzfahrtInt)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Satzdurchgänge)
-                Leserichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Satzpause)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Positionierart)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Schritte)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Startfrequenz)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Maximalfrequenz1)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Maximalfrequenz2)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Rampe)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Richtung)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Richtungsumkehr)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).ReferenzfahrtExt)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).ReferenzfahrtInt)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Satzdurchgänge)
+                Schreibrichtung.WriteLine(Motor(Zeilencounter1, Zeilencounter2).Satzpause)
             Next
         Next
-        Leserichtung.Close()
+        Schreibrichtung.Close()
 
         Me.Text = "Lanbenia-Munich      " & Pfad
     End Sub
@@ -302,62 +302,62 @@ Partial Public Class frmHauptmenue
         End With
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             Pfad = OpenFileDialog1.FileName
-            Dim Schreibrichtung As System.IO.StreamReader
+            Dim Leserichtung As System.IO.StreamReader
             Dim Zeilencounter1 As Integer
             Dim Zeilencounter2 As Integer
-            Schreibrichtung = System.IO.File.OpenText(Pfad)
+            Leserichtung = System.IO.File.OpenText(Pfad)
             ' Lines are matched to fields only by position, in the order DateiSpeichernUnter
             ' writes them. A file with a different layout loads shifted values into the wrong
             ' fields.
             For Zeilencounter1 = 1 To 16
-                Motor(Zeilencounter1, 0).Steuerung = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).Betriebsmodus = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).Schrittmodus = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).Phasenstrom = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).Stromabsenkung = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).EinheitSchritte = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).Vorschubkonstante = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).Untersetzung = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).Getriebe = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).EinheitGeschwindigkeit = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).EinheitPosition = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).IstPosition = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).Endschaltertyp = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).EndschalterverhaltenExt = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).EndschalterverhaltenInt = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).EndschalterverhaltenBetrExt = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).EndschalterverhaltenBetrInt = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).Umkehrspiel = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).Schrittwinkel = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).Stromgrenze = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).Polpaarzahl = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).Encoderstrichzahl = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).Istwertglättung = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).I_P = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).I_I = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).D_P = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).D_I = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).P_P = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).P_V = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).Ueberlastgrenze = Schreibrichtung.ReadLine
-                Motor(Zeilencounter1, 0).Ueberlastdauer = Schreibrichtung.ReadLine
+                Motor(Zeilencounter1, 0).Steuerung = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).Betriebsmodus = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).Schrittmodus = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).Phasenstrom = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).Stromabsenkung = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).EinheitSchritte = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).Vorschubkonstante = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).Untersetzung = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).Getriebe = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).EinheitGeschwindigkeit = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).EinheitPosition = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).IstPosition = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).Endschaltertyp = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).EndschalterverhaltenExt = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).EndschalterverhaltenInt = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).EndschalterverhaltenBetrExt = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).EndschalterverhaltenBetrInt = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).Umkehrspiel = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).Schrittwinkel = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).Stromgrenze = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).Polpaarzahl = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).Encoderstrichzahl = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).Istwertglättung = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).I_P = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).I_I = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).D_P = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).D_I = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).P_P = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).P_V = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).Ueberlastgrenze = Leserichtung.ReadLine
+                Motor(Zeilencounter1, 0).Ueberlastdauer = Leserichtung.ReadLine
 
                 For Zeilencounter2 = 1 To 16
-                    Motor(Zeilencounter1, Zeilencounter2).Positionierart = Schreibrichtung.ReadLine
-                    Motor(Zeilencounter1, Zeilencounter2).Schritte = Schreibrichtung.ReadLine
-                    Motor(Zeilencounter1, Zeilencounter2).Startfrequenz = Schreibrichtung.ReadLine
-                    Motor(Zeilencounter1, Zeilencounter2).Maximalfrequenz1 = Schreibrichtung.ReadLine
-                    Motor(Zeilencounter1, Zeilencounter2).Maximalfrequenz2 = Schreibrichtung.ReadLine
-                    Motor(Zeilencounter1, Zeilencounter2).Rampe = Schreibrichtung.ReadLine
-                    Motor(Zeilencounter1, Zeilencounter2).Richtung = Schreibrichtung.ReadLine
-                    Motor(Zeilencounter1, Zeilencounter2).Richtungsumkehr = Schreibrichtung.ReadLine
-                    Motor(Zeilencounter1, Zeilencounter2).ReferenzfahrtExt = Schreibrichtung.ReadLine
-                    Motor(Zeilencounter1, Zeilencounter2).ReferenzfahrtInt = Schreibrichtung.ReadLine
-                    Motor(Zeilencounter1, Zeilencounter2).Satzdurchgänge = Schreibrichtung.ReadLine
-                    Motor(Zeilencounter1, Zeilencounter2).Satzpause = Schreibrichtung.ReadLine
+                    Motor(Zeilencounter1, Zeilencounter2).Positionierart = Leserichtung.ReadLine
+                    Motor(Zeilencounter1, Zeilencounter2).Schritte = Leserichtung.ReadLine
+                    Motor(Zeilencounter1, Zeilencounter2).Startfrequenz = Leserichtung.ReadLine
+                    Motor(Zeilencounter1, Zeilencounter2).Maximalfrequenz1 = Leserichtung.ReadLine
+                    Motor(Zeilencounter1, Zeilencounter2).Maximalfrequenz2 = Leserichtung.ReadLine
+                    Motor(Zeilencounter1, Zeilencounter2).Rampe = Leserichtung.ReadLine
+                    Motor(Zeilencounter1, Zeilencounter2).Richtung = Leserichtung.ReadLine
+                    Motor(Zeilencounter1, Zeilencounter2).Richtungsumkehr = Leserichtung.ReadLine
+                    Motor(Zeilencounter1, Zeilencounter2).ReferenzfahrtExt = Leserichtung.ReadLine
+                    Motor(Zeilencounter1, Zeilencounter2).ReferenzfahrtInt = Leserichtung.ReadLine
+                    Motor(Zeilencounter1, Zeilencounter2).Satzdurchgänge = Leserichtung.ReadLine
+                    Motor(Zeilencounter1, Zeilencounter2).Satzpause = Leserichtung.ReadLine
                 Next
             Next
-            Schreibrichtung.Close()
+            Leserichtung.Close()
 
             ' This sets the title that DateiSpeichern later reads the path from.
             Me.Text = "Lanbenia-Munich      " & Pfad
