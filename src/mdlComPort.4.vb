@@ -23,12 +23,12 @@ Partial Module mdlComPort
 			' The motor number goes out as one character whose code is the number, not as digits.
 			' Encoding.ASCII passes only codes 0 to 127 unchanged, so MotorNr and the value must
 			' stay in that range to come back as sent.
-			Com.Write(System.Text.Encoding.ASCII.GetBytes("#" & CStr(Chr(MotorNr)) & "l" & CStr(Endschalterverhalten) & Chr(13)))
+			Com.Write(System.Text.Encoding.ASCII.GetBytes("#" & Chr(MotorNr) & "l" & CStr(Endschalterverhalten) & Chr(13)))
 			' Char_in starts as Nothing, which VB concatenation and Len treat as an empty string.
 			' The loop ends only when the length is exactly the expected one.
 			Do 
 				Com.Read(1)
-				Char_in = Char_in & CStr(Com.InputStreamString)
+				Char_in = Char_in & Com.InputStreamString
 			Loop Until Len(Char_in) = Len_Schalterverhalten
 			
 			If Asc(Mid(Char_in, 1, 1)) = MotorNr Then
@@ -87,12 +87,12 @@ Partial Module mdlComPort
 		
 		Try
 			
-			Com.Write(System.Text.Encoding.ASCII.GetBytes("#" & CStr(Chr(MotorNr)) & "e" & CStr(Endschaltertyp) & Chr(13)))
+			Com.Write(System.Text.Encoding.ASCII.GetBytes("#" & Chr(MotorNr) & "e" & CStr(Endschaltertyp) & Chr(13)))
 			' The reply is the motor number, "e", one type character and one more character, four
 			' in all.
 			Do 
 				Com.Read(1)
-				Char_in = Char_in & CStr(Com.InputStreamString)
+				Char_in = Char_in & Com.InputStreamString
 			Loop Until Len(Char_in) = 4
 			
 			If Asc(Mid(Char_in, 1, 1)) = MotorNr Then
@@ -153,10 +153,10 @@ Partial Module mdlComPort
 			
 			Motor_Bereit = "NBereit"
 			
-			Com.Write(System.Text.Encoding.ASCII.GetBytes("#" & CStr(Chr(MotorNr)) & "$" & Chr(13)))
+			Com.Write(System.Text.Encoding.ASCII.GetBytes("#" & Chr(MotorNr) & "$" & Chr(13)))
 			Do 
 				Com.Read(1)
-				Char_in = Char_in & CStr(Com.InputStreamString)
+				Char_in = Char_in & Com.InputStreamString
 			Loop Until Len(Char_in) = 4
 			
 			If Asc(Mid(Char_in, 1, 1)) = MotorNr Then
@@ -233,12 +233,12 @@ Partial Module mdlComPort
 		
 		Try
 			
-			Com.Write(System.Text.Encoding.ASCII.GetBytes("#" & CStr(Chr(MotorNr)) & " " & Chr(13)))
+			Com.Write(System.Text.Encoding.ASCII.GetBytes("#" & Chr(MotorNr) & " " & Chr(13)))
 			' The reply is the motor number, the space, two version characters and one more
 			' character, five in all.
 			Do 
 				Com.Read(1)
-				Char_in = Char_in & CStr(Com.InputStreamString)
+				Char_in = Char_in & Com.InputStreamString
 			Loop Until Len(Char_in) = 5
 			
 			If Asc(Mid(Char_in, 1, 1)) = MotorNr Then
@@ -293,11 +293,11 @@ Partial Module mdlComPort
 		
 		Try
 			
-			Com.Write(System.Text.Encoding.ASCII.GetBytes("#" & CStr(Chr(MotorNr)) & "c" & Chr(13)))
+			Com.Write(System.Text.Encoding.ASCII.GetBytes("#" & Chr(MotorNr) & "c" & Chr(13)))
 			' Three characters are read: the motor number, "c" and one more.
 			Do 
 				Com.Read(1)
-				Char_in = Char_in & CStr(Com.InputStreamString)
+				Char_in = Char_in & Com.InputStreamString
 			Loop Until Len(Char_in) = 3
 			
 			If Asc(Mid(Char_in, 1, 1)) = MotorNr Then
@@ -348,10 +348,10 @@ Partial Module mdlComPort
 			' For example, the record number "12" waits for five reply characters.
 			Len_Satznummer = Len(Satznummer) + 3
 			
-			Com.Write(System.Text.Encoding.ASCII.GetBytes("#" & CStr(Chr(MotorNr)) & ">" & Satznummer & Chr(13)))
+			Com.Write(System.Text.Encoding.ASCII.GetBytes("#" & Chr(MotorNr) & ">" & Satznummer & Chr(13)))
 			Do 
 				Com.Read(1)
-				Char_in = Char_in & CStr(Com.InputStreamString)
+				Char_in = Char_in & Com.InputStreamString
 			Loop Until Len(Char_in) = Len_Satznummer
 			
 			If Asc(Mid(Char_in, 1, 1)) = MotorNr Then
@@ -413,12 +413,12 @@ Partial Module mdlComPort
 			
 			Istposition_Auslesen = 0
 
-            Com.Write(System.Text.Encoding.ASCII.GetBytes("#" & CStr(Chr(MotorNr)) & "C" & Chr(13)))
+            Com.Write(System.Text.Encoding.ASCII.GetBytes("#" & Chr(MotorNr) & "C" & Chr(13)))
 			' The reply is the motor number, "C", nine digits and one more character, twelve in
 			' all.
 			Do 
 				Com.Read(1)
-				Char_in = Char_in & CStr(Com.InputStreamString)
+				Char_in = Char_in & Com.InputStreamString
 			Loop Until Len(Char_in) = 12
 			
 			If Asc(Mid(Char_in, 1, 1)) = MotorNr Then
@@ -469,13 +469,13 @@ Partial Module mdlComPort
 		
 		Try
 			
-			Com.Write(System.Text.Encoding.ASCII.GetBytes("#" & CStr(Chr(MotorNr)) & "Z" & Adresse & Chr(13)))
+			Com.Write(System.Text.Encoding.ASCII.GetBytes("#" & Chr(MotorNr) & "Z" & Adresse & Chr(13)))
 			
 			' The reply is the motor number, "Z", three address characters, three value characters
 			' and one more character, nine in all.
 			Do 
 				Com.Read(1)
-				Char_in = Char_in & CStr(Com.InputStreamString)
+				Char_in = Char_in & Com.InputStreamString
 			Loop Until Len(Char_in) = 9
 			
 			If Asc(Mid(Char_in, 1, 1)) = MotorNr Then

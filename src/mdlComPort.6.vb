@@ -34,7 +34,7 @@ Partial Module mdlComPort
             ' The frame is "#", then the motor number as one character whose code equals MotorNr
             ' (motor 1 is character code 1, not the digit "1"), then the letter "N", the value
             ' text and a carriage return.
-            Com.Write(System.Text.Encoding.ASCII.GetBytes("#" + CStr(Chr(MotorNr)) + "N" + Strichzahl + Chr(13))) 'Code aussenden
+            Com.Write(System.Text.Encoding.ASCII.GetBytes("#" + Chr(MotorNr) + "N" + Strichzahl + Chr(13))) 'Code aussenden
 
             ' Reading stops only when the collected reply length equals Anzahl exactly, so a
             ' shorter reply keeps the call waiting here.
@@ -103,7 +103,7 @@ errhdl:
 
             ErfolgreichGelesen = False
 
-            Com.Write(System.Text.Encoding.ASCII.GetBytes("#" + CStr(Chr(MotorNr)) + "H" + Istwertglättung + Chr(13))) ' Code aussenden
+            Com.Write(System.Text.Encoding.ASCII.GetBytes("#" + Chr(MotorNr) + "H" + Istwertglättung + Chr(13))) ' Code aussenden
 
             Do ' Antwort empfangen
                 Com.Read(1)
@@ -158,7 +158,7 @@ errhdl:
 
             ErfolgreichGelesen = False
 
-            Com.Write(System.Text.Encoding.ASCII.GetBytes("#" + CStr(Chr(MotorNr)) + "L" + I_P + Chr(13))) ' Code aussenden
+            Com.Write(System.Text.Encoding.ASCII.GetBytes("#" + Chr(MotorNr) + "L" + I_P + Chr(13))) ' Code aussenden
 
             Do ' Antwort empfangen
                 Com.Read(1)
@@ -212,7 +212,7 @@ errhdl:
 
             ErfolgreichGelesen = False
 
-            Com.Write(System.Text.Encoding.ASCII.GetBytes("#" + CStr(Chr(MotorNr)) + "J" + I_I + Chr(13))) ' Code aussenden
+            Com.Write(System.Text.Encoding.ASCII.GetBytes("#" + Chr(MotorNr) + "J" + I_I + Chr(13))) ' Code aussenden
 
             Do ' Antwort empfangen
                 Com.Read(1)
@@ -265,7 +265,7 @@ errhdl:
 
             ErfolgreichGelesen = False
 
-            Com.Write(System.Text.Encoding.ASCII.GetBytes("#" + CStr(Chr(MotorNr)) + "K" + D_P + Chr(13))) ' Code aussenden
+            Com.Write(System.Text.Encoding.ASCII.GetBytes("#" + Chr(MotorNr) + "K" + D_P + Chr(13))) ' Code aussenden
 
             Do ' Antwort empfangen
                 Com.Read(1)
@@ -319,7 +319,7 @@ errhdl:
 
             ErfolgreichGelesen = False
 
-            Com.Write(System.Text.Encoding.ASCII.GetBytes("#" + CStr(Chr(MotorNr)) + "I" + D_I + Chr(13))) ' Code aussenden
+            Com.Write(System.Text.Encoding.ASCII.GetBytes("#" + Chr(MotorNr) + "I" + D_I + Chr(13))) ' Code aussenden
 
             Do ' Antwort empfangen
                 Com.Read(1)
@@ -364,7 +364,7 @@ errhdl:
 
             ErfolgreichGelesen = False
 
-            Com.Write(System.Text.Encoding.ASCII.GetBytes("#" + CStr(Chr(MotorNr)) + "k" + P_P + Chr(13))) ' Code aussenden
+            Com.Write(System.Text.Encoding.ASCII.GetBytes("#" + Chr(MotorNr) + "k" + P_P + Chr(13))) ' Code aussenden
 
             Do ' Antwort empfangen
                 Com.Read(1)
@@ -407,7 +407,7 @@ errhdl:
 
             ErfolgreichGelesen = False
 
-            Com.Write(System.Text.Encoding.ASCII.GetBytes("#" + CStr(Chr(MotorNr)) + "V" + P_V + Chr(13))) ' Code aussenden
+            Com.Write(System.Text.Encoding.ASCII.GetBytes("#" + Chr(MotorNr) + "V" + P_V + Chr(13))) ' Code aussenden
 
             Do ' Antwort empfangen
                 Com.Read(1)
