@@ -42,18 +42,18 @@ Partial Public Class frmReglereinstellungen
                 Meldung = MessageBox.Show("Current controller version is PD4-I-V1" & vbNewLine & "Change version?", "Lanbenia-Munich", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             End If
             ' 6 is the value of DialogResult.Yes.
-            If Meldung = 6 Then
+            If Meldung = vbYes Then
                 Motor(Motornummer, 0).Steuerung = "PD4-I-V1"
                 frmHauptmenue.DefInstance.lblMotornummer.Text = "Motor " & Motornummer & " " & Motor(Motornummer, 0).Steuerung
-                frmHauptmenue.DefInstance.lblStartfrequenz.Visible = 1
-                frmHauptmenue.DefInstance.lblEinheitStartfrequenz.Visible = 1
-                frmHauptmenue.DefInstance.txtStartfrequenz.Visible = 1
-                frmHauptmenue.DefInstance.mnuReglereinstellungen.Enabled = 0
-                frmHauptmenue.DefInstance.lblSatzdurchgänge.Visible = 0
-                frmHauptmenue.DefInstance.txtSatzdurchgänge.Visible = 0
-                frmHauptmenue.DefInstance.lblSatzpause.Visible = 0
-                frmHauptmenue.DefInstance.txtSatzpause.Visible = 0
-                frmHauptmenue.DefInstance.lblEinheitSatzpause.Visible = 0
+                frmHauptmenue.DefInstance.lblStartfrequenz.Visible = True
+                frmHauptmenue.DefInstance.lblEinheitStartfrequenz.Visible = True
+                frmHauptmenue.DefInstance.txtStartfrequenz.Visible = True
+                frmHauptmenue.DefInstance.mnuReglereinstellungen.Enabled = False
+                frmHauptmenue.DefInstance.lblSatzdurchgänge.Visible = False
+                frmHauptmenue.DefInstance.txtSatzdurchgänge.Visible = False
+                frmHauptmenue.DefInstance.lblSatzpause.Visible = False
+                frmHauptmenue.DefInstance.txtSatzpause.Visible = False
+                frmHauptmenue.DefInstance.lblEinheitSatzpause.Visible = False
                 frmHauptmenue.DefInstance.Motordaten_anzeigen()
                 GoTo Schritt_Ende
             Else
@@ -65,18 +65,18 @@ Partial Public Class frmReglereinstellungen
             Else
                 Meldung = MessageBox.Show("Current controller version is PD4-I-V2" & vbNewLine & "Change version?", "Lanbenia-Munich", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             End If
-            If Meldung = 6 Then
+            If Meldung = vbYes Then
                 Motor(Motornummer, 0).Steuerung = "PD4-I-V2"
                 frmHauptmenue.DefInstance.lblMotornummer.Text = "Motor " & Motornummer & " " & Motor(Motornummer, 0).Steuerung
-                frmHauptmenue.DefInstance.lblStartfrequenz.Visible = 1
-                frmHauptmenue.DefInstance.lblEinheitStartfrequenz.Visible = 1
-                frmHauptmenue.DefInstance.txtStartfrequenz.Visible = 1
-                frmHauptmenue.DefInstance.mnuReglereinstellungen.Enabled = 0
-                frmHauptmenue.DefInstance.lblSatzdurchgänge.Visible = 1
-                frmHauptmenue.DefInstance.txtSatzdurchgänge.Visible = 1
-                frmHauptmenue.DefInstance.lblSatzpause.Visible = 1
-                frmHauptmenue.DefInstance.txtSatzpause.Visible = 1
-                frmHauptmenue.DefInstance.lblEinheitSatzpause.Visible = 1
+                frmHauptmenue.DefInstance.lblStartfrequenz.Visible = True
+                frmHauptmenue.DefInstance.lblEinheitStartfrequenz.Visible = True
+                frmHauptmenue.DefInstance.txtStartfrequenz.Visible = True
+                frmHauptmenue.DefInstance.mnuReglereinstellungen.Enabled = False
+                frmHauptmenue.DefInstance.lblSatzdurchgänge.Visible = True
+                frmHauptmenue.DefInstance.txtSatzdurchgänge.Visible = True
+                frmHauptmenue.DefInstance.lblSatzpause.Visible = True
+                frmHauptmenue.DefInstance.txtSatzpause.Visible = True
+                frmHauptmenue.DefInstance.lblEinheitSatzpause.Visible = True
                 frmHauptmenue.DefInstance.Motordaten_anzeigen()
                 GoTo Schritt_Ende
             Else
@@ -88,18 +88,18 @@ Partial Public Class frmReglereinstellungen
             Else
                 Meldung = MessageBox.Show("Current controller version is PD6-I" & vbNewLine & "Change version?", "Lanbenia-Munich", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             End If
-            If Meldung = 6 Then
+            If Meldung = vbYes Then
                 Motor(Motornummer, 0).Steuerung = "PD6-I"
                 frmHauptmenue.DefInstance.lblMotornummer.Text = "Motor " & Motornummer & " " & Motor(Motornummer, 0).Steuerung
-                frmHauptmenue.DefInstance.lblStartfrequenz.Visible = 1
-                frmHauptmenue.DefInstance.lblEinheitStartfrequenz.Visible = 1
-                frmHauptmenue.DefInstance.txtStartfrequenz.Visible = 1
-                frmHauptmenue.DefInstance.mnuReglereinstellungen.Enabled = 0
-                frmHauptmenue.DefInstance.lblSatzdurchgänge.Visible = 1
-                frmHauptmenue.DefInstance.txtSatzdurchgänge.Visible = 1
-                frmHauptmenue.DefInstance.lblSatzpause.Visible = 1
-                frmHauptmenue.DefInstance.txtSatzpause.Visible = 1
-                frmHauptmenue.DefInstance.lblEinheitSatzpause.Visible = 1
+                frmHauptmenue.DefInstance.lblStartfrequenz.Visible = True
+                frmHauptmenue.DefInstance.lblEinheitStartfrequenz.Visible = True
+                frmHauptmenue.DefInstance.txtStartfrequenz.Visible = True
+                frmHauptmenue.DefInstance.mnuReglereinstellungen.Enabled = False
+                frmHauptmenue.DefInstance.lblSatzdurchgänge.Visible = True
+                frmHauptmenue.DefInstance.txtSatzdurchgänge.Visible = True
+                frmHauptmenue.DefInstance.lblSatzpause.Visible = True
+                frmHauptmenue.DefInstance.txtSatzpause.Visible = True
+                frmHauptmenue.DefInstance.lblEinheitSatzpause.Visible = True
                 frmHauptmenue.DefInstance.Motordaten_anzeigen()
                 GoTo Schritt_Ende
             Else
@@ -113,19 +113,19 @@ Partial Public Class frmReglereinstellungen
             End If
             ' Unlike the other version branches, accepting the change here does not jump to
             ' Schritt_Ende, so the test move goes on with the new controller type.
-            If Meldung = 6 Then
+            If Meldung = vbYes Then
                 Motor(Motornummer, 0).Steuerung = "DMCI62"
                 Motor(Motornummer, 0).EinheitGeschwindigkeit = "U/min"
                 frmHauptmenue.DefInstance.lblMotornummer.Text = "Motor " & Motornummer & " " & Motor(Motornummer, 0).Steuerung
-                frmHauptmenue.DefInstance.lblStartfrequenz.Visible = 0
-                frmHauptmenue.DefInstance.lblEinheitStartfrequenz.Visible = 0
-                frmHauptmenue.DefInstance.txtStartfrequenz.Visible = 0
-                frmHauptmenue.DefInstance.mnuReglereinstellungen.Enabled = 1
-                frmHauptmenue.DefInstance.lblSatzdurchgänge.Visible = 1
-                frmHauptmenue.DefInstance.txtSatzdurchgänge.Visible = 1
-                frmHauptmenue.DefInstance.lblSatzpause.Visible = 1
-                frmHauptmenue.DefInstance.txtSatzpause.Visible = 1
-                frmHauptmenue.DefInstance.lblEinheitSatzpause.Visible = 1
+                frmHauptmenue.DefInstance.lblStartfrequenz.Visible = False
+                frmHauptmenue.DefInstance.lblEinheitStartfrequenz.Visible = False
+                frmHauptmenue.DefInstance.txtStartfrequenz.Visible = False
+                frmHauptmenue.DefInstance.mnuReglereinstellungen.Enabled = True
+                frmHauptmenue.DefInstance.lblSatzdurchgänge.Visible = True
+                frmHauptmenue.DefInstance.txtSatzdurchgänge.Visible = True
+                frmHauptmenue.DefInstance.lblSatzpause.Visible = True
+                frmHauptmenue.DefInstance.txtSatzpause.Visible = True
+                frmHauptmenue.DefInstance.lblEinheitSatzpause.Visible = True
                 frmHauptmenue.DefInstance.Motordaten_anzeigen()
             Else
                 GoTo Schritt_Ende
@@ -136,18 +136,18 @@ Partial Public Class frmReglereinstellungen
             Else
                 Meldung = MessageBox.Show("Current controller version is SMCI21-1" & vbNewLine & "Change version?", "Lanbenia-Munich", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             End If
-            If Meldung = 6 Then
+            If Meldung = vbYes Then
                 Motor(Motornummer, 0).Steuerung = "SMCI21-1"
                 frmHauptmenue.DefInstance.lblMotornummer.Text = "Motor " & Motornummer & " " & Motor(Motornummer, 0).Steuerung
-                frmHauptmenue.DefInstance.lblStartfrequenz.Visible = 1
-                frmHauptmenue.DefInstance.lblEinheitStartfrequenz.Visible = 1
-                frmHauptmenue.DefInstance.txtStartfrequenz.Visible = 1
-                frmHauptmenue.DefInstance.mnuReglereinstellungen.Enabled = 0
-                frmHauptmenue.DefInstance.lblSatzdurchgänge.Visible = 0
-                frmHauptmenue.DefInstance.txtSatzdurchgänge.Visible = 0
-                frmHauptmenue.DefInstance.lblSatzpause.Visible = 0
-                frmHauptmenue.DefInstance.txtSatzpause.Visible = 0
-                frmHauptmenue.DefInstance.lblEinheitSatzpause.Visible = 0
+                frmHauptmenue.DefInstance.lblStartfrequenz.Visible = True
+                frmHauptmenue.DefInstance.lblEinheitStartfrequenz.Visible = True
+                frmHauptmenue.DefInstance.txtStartfrequenz.Visible = True
+                frmHauptmenue.DefInstance.mnuReglereinstellungen.Enabled = False
+                frmHauptmenue.DefInstance.lblSatzdurchgänge.Visible = False
+                frmHauptmenue.DefInstance.txtSatzdurchgänge.Visible = False
+                frmHauptmenue.DefInstance.lblSatzpause.Visible = False
+                frmHauptmenue.DefInstance.txtSatzpause.Visible = False
+                frmHauptmenue.DefInstance.lblEinheitSatzpause.Visible = False
                 frmHauptmenue.DefInstance.Motordaten_anzeigen()
                 GoTo Schritt_Ende
             Else
@@ -237,14 +237,14 @@ Schritt_Ende:
         ' Every exit path, including a failed open, ends here. It closes the port if open and
         ' re-enables the buttons.
         If Com.IsOpen Then Com.Close()
-        cmdTest.Enabled = 1
-        cmdLöschen.Enabled = 1
-        cmdUeberlastÜbernehmen.Enabled = 1
-        cmdÜbernehmen.Enabled = 1
-        cmdStromreglerÜbernehmen.Enabled = 1
-        cmdDrehzahlreglerÜbernehmen.Enabled = 1
-        cmdPositionsreglerÜbernehmen.Enabled = 1
-        cmdAuslesen.Enabled = 1
+        cmdTest.Enabled = True
+        cmdLöschen.Enabled = True
+        cmdUeberlastÜbernehmen.Enabled = True
+        cmdÜbernehmen.Enabled = True
+        cmdStromreglerÜbernehmen.Enabled = True
+        cmdDrehzahlreglerÜbernehmen.Enabled = True
+        cmdPositionsreglerÜbernehmen.Enabled = True
+        cmdAuslesen.Enabled = True
     End Sub
 
     ''' <summary>
@@ -262,12 +262,12 @@ Schritt_Ende:
         ' so each test adds exactly one curve and later calls do nothing.
         If ErsteWerte = False Then Exit Sub
         If GrafikNeuZeichnen = False Then Exit Sub
-        lblYAchse.Visible = 1
-        lbl100ms.Visible = 1
-        lbl200ms.Visible = 1
-        lbl300ms.Visible = 1
-        lbl400ms.Visible = 1
-        lbl500ms.Visible = 1
+        lblYAchse.Visible = True
+        lbl100ms.Visible = True
+        lbl200ms.Visible = True
+        lbl300ms.Visible = True
+        lbl400ms.Visible = True
+        lbl500ms.Visible = True
 
         Grafikzähler += 1
         ' Curves build up on the same bitmap. On the sixth run the counter wraps back to red and
@@ -370,12 +370,12 @@ Schritt_Ende:
     End Sub
 
     Private Sub cmdLöschen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLöschen.Click
-        lblYAchse.Visible = 0
-        lbl100ms.Visible = 0
-        lbl200ms.Visible = 0
-        lbl300ms.Visible = 0
-        lbl400ms.Visible = 0
-        lbl500ms.Visible = 0
+        lblYAchse.Visible = False
+        lbl100ms.Visible = False
+        lbl200ms.Visible = False
+        lbl300ms.Visible = False
+        lbl400ms.Visible = False
+        lbl500ms.Visible = False
         ' Disposed only now: hiding a label repaints the form (OnPaint shows b) at once under Mono.
         Me.b.Dispose()
         b = New Bitmap(504, 167, Imaging.PixelFormat.Format32bppArgb)
