@@ -154,12 +154,12 @@ Public Class FahrtTests
         ' hält die Steuerung mitten im Auslesen der Sätze an: das Auslesen endet mit der Meldung und schließt die Schnittstelle
         Dim Pid As Integer = CInt(Process.Start(New ProcessStartInfo("pgrep", "-f Steuerung.exe") With {.RedirectStandardOutput = True, .UseShellExecute = False}).StandardOutput.ReadLine())
         Dim Neu As Double = Motor(1, 1).Schritte
-        Dim Anhalten = Threading.Tasks.Task.Run(Sub()
-                                                    Do Until Motor(1, 1).Schritte <> Neu
-                                                        Sleep(1)
-                                                    Loop
-                                                    kill(Pid, 19)
-                                                End Sub)
+        Threading.Tasks.Task.Run(Sub()
+                                 Do Until Motor(1, 1).Schritte <> Neu
+                                     Sleep(1)
+                                 Loop
+                                 kill(Pid, 19)
+                             End Sub)
         Try
             Ui(Sub()
                    f.cmdDatenAuslesen.PerformClick()
