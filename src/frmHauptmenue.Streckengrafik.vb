@@ -727,11 +727,10 @@ Partial Public Class frmHauptmenue
                 lblEinheitStrecke16.Visible = True
                 txtStrecke16.Text = Schritte_in_mm(Motor(Motornummer, 16).Schritte, Motor(Motornummer, 0).Schrittmodus, Motor(Motornummer, 0).Schrittwinkel, Motor(Motornummer, 0).Vorschubkonstante, Motor(Motornummer, 0).Getriebe, Motor(Motornummer, 0).Untersetzung, Motor(Motornummer, 0).Encoderstrichzahl * 4).ToString("N3")
             End If
-            ' This is the only statement in the method that sets the flag back to True, and it
-            ' runs only after all sixteen mm values are written. Leaving the Schritte or Grad
-            ' branch, or matching no unit at all, ends the method with the flag still False.
-            NeuBerechnen = True
         End Select
+        ' Set back to True once the distances of every unit are written, so later edits are
+        ' recalculated again.
+        NeuBerechnen = True
 
     End Sub
 
