@@ -48,15 +48,19 @@ Public Class EinstellungenTests
                m.cmbEinheitStrecke.Text = "Grad"
                m.cmbMotorSchrittwinkel.Text = "0,9°/Schritt"
                m.txtUmkehrspiel.Text = "300"
-               ' eine abgelehnte Untersetzung lässt den Port nicht offen: das nächste OK sendet
+               ' eine abgelehnte Vorschubkonstante oder Untersetzung lässt den Port nicht offen: das nächste OK sendet
+               m.cmbEinheitZähler.Text = "mm"
+               m.txtVorschubkonstante.Text = "0"
+               m.cmdOK.PerformClick()
+               m.cmbEinheitZähler.Text = "Grad"
                m.chkGetriebeuntersetzung.Checked = True
                m.txtGetriebeuntersetzung.Text = "abc"
                m.cmdOK.PerformClick()
-               Assert.Equal({"Ungültige Getriebeuntersetzung!"}, Meldungen)
+               Assert.Equal({"Vorschubkonstante muss größer 0 sein!", "Ungültige Getriebeuntersetzung!"}, Meldungen)
                m.txtGetriebeuntersetzung.Text = "2"
                m.cmdOK.PerformClick()
                Assert.True(f.Visible)
-               Assert.Single(Meldungen)
+               Assert.Equal(2, Meldungen.Count)
                Assert.Equal({"Grad", "0,9", "300"}, {Motor(1, 0).EinheitSchritte, CStr(Motor(1, 0).Schrittwinkel), CStr(Motor(1, 0).Umkehrspiel)})
                Assert.Equal(Schritte_in_Grad(400, "Halbschritt", 0.9, True, 2, 4000), CDbl(f.txtStrecke1.Text))
                Neu_und_auslesen(f)
