@@ -152,12 +152,11 @@ Public Class FahrtTests
                ' im Drehzahlbetrieb ebenso: jeder Satz behält seine eigene Rampe
                f.mnuDrehzahl.PerformClick()
                For n As Integer = 1 To 16 : Motor(1, n).Rampe = 20 + n : Next
-               Vorher = Sätze()
                f.cmdDatenSpeichern.PerformClick()
                f.mnuDateiNeu.PerformClick()
                f.cmdDatenAuslesen.PerformClick()
                Assert.Equal("D", Motor(1, 0).Betriebsmodus)
-               Assert.Equal(Vorher.Select(Function(z) z.Split("|"c)(4)), Sätze().Select(Function(z) z.Split("|"c)(4)))
+               Assert.Equal(Enumerable.Range(21, 16), Enumerable.Range(1, 16).Select(Function(n) Motor(1, n).Rampe))
                f.mnuDateiNeu.PerformClick()
            End Sub)
         ' hält die Steuerung mitten im Auslesen der Sätze an: das Auslesen endet mit der Meldung und schließt die Schnittstelle
